@@ -391,6 +391,22 @@ ALTER DATABASE [" & Banco & "] SET MULTI_USER"
 
     End Sub
     ''' <summary>
+    ''' Como Label6_Click: se Conec_sql já responde, só avisa; senão cria o banco de conexões, pela
+    ''' instância 2022 quando ela está marcada, ou restaurando @bd_conexoes.bak.
+    ''' </summary>
+    Private Sub criar_banco_de_Conexoes_clique()
+        If Testar_conexa_conecct() = True Then
+            Dim mencagem As New AlertDialog("O Banco de dados { Conec_sql } já existe!")
+            mencagem.ShowMessageBox_alerta()
+            Return
+        End If
+        If btn_marcar_sqlserver_2022.BackgroundImage IsNot Nothing Then
+            Criar_banco_conect_2022()
+        Else
+            criar_database_db_conexoes()
+        End If
+    End Sub
+    ''' <summary>
     ''' The data file starts at 40960 KB (40 MB) and grows by 1 MB. The log starts at 12352 KB and
     ''' grows by 10 percent.
     ''' </summary>

@@ -532,4 +532,25 @@ Partial Public Class FinalizarInstalacao
         End Try
     End Function
 
+    ''' <summary>
+    ''' Modo misto (LoginMode 2) na instância registrada como SQLEXPRESS, para que o sa entre com senha.
+    ''' </summary>
+    Public Function Habilitar_logon_com_senha() As Boolean
+        Dim instancia = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Microsoft SQL Server\Instance Names\SQL").GetValue("SQLEXPRESS")
+        Using chave = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\Microsoft\Microsoft SQL Server\" & instancia & "\MSSQLServer")
+            chave.SetValue("LoginMode", 2, Microsoft.Win32.RegistryValueKind.DWord)
+        End Using
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' O mesmo para a instância do SQL Server 2014 (MSSQL12.SQLEXPRESS).
+    ''' </summary>
+    Public Function Habilitar_logon_com_senha_versao_antiga() As Boolean
+        Using chave = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\Microsoft\Microsoft SQL Server\MSSQL12.SQLEXPRESS\MSSQLServer")
+            chave.SetValue("LoginMode", 2, Microsoft.Win32.RegistryValueKind.DWord)
+        End Using
+        Return True
+    End Function
+
 End Class

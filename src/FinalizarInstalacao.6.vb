@@ -178,6 +178,30 @@ Sair:
         End If
     End Sub
 
+    ''' <summary>
+    ''' Tira o aviso "Selecione Servidor ou Terminal" e lista em DataGridView1 as configurações que o
+    ''' papel escolhido precisa, com o estado que as verificações do formulário dão a cada uma.
+    ''' </summary>
+    Private Sub Iniciar_validar()
+        lbl_legenda_mostrar.Visible = False
+        DataGridView1.Rows.Clear()
+        DataGridView1.Rows.Add("Regra de firewall do ERP", If(Veriicar_se_regra_ja_existe("Allerel_SistemasGESTOR"), "Configurada", "Não configurada"), "Configurar")
+        If rd_servidor.Checked = False Then Return
+
+        Dim instancia_instalada = {"MSSQL12", "MSSQL15", "MSSQL16"}.Any(Function(v) Directory.Exists("C:\Program Files\Microsoft SQL Server\" & v & ".SQLEXPRESS\MSSQL\DATA"))
+        DataGridView1.Rows.Add("Instância SQL Server", If(instancia_instalada, "Instalada", "Não instalada"), "Configurar")
+        DataGridView1.Rows.Add("Regra de firewall do SQL Server", If(Veriicar_se_regra_ja_existe("SQL Server 1433"), "Configurada", "Não configurada"), "Configurar")
+        Dim compartilhada As String
+        Try
+            compartilhada = If(Verificar_se_pasta_esta_compartilhada("C:\Allerel_Sistemas"), "Compartilhada", "Não compartilhada")
+        Catch ex As Exception
+            compartilhada = "Não verificada: " & ex.Message
+        End Try
+        DataGridView1.Rows.Add("Compartilhamento da pasta Allerel_Sistemas", compartilhada, "Configurar")
+        DataGridView1.Rows.Add("Logon sa com senha", "Não configurado", "Configurar")
+        DataGridView1.Rows.Add("Banco de Conexões", If(Testar_conexa_conecct(), "Criado", "Não criado"), "Configurar")
+    End Sub
+
     Private Sub Marcar_servidor()
         Label3.ForeColor = Color.White
     End Sub

@@ -155,6 +155,28 @@ Partial Public Class FinalizarInstalacao
         ByVal bufferLength As Integer,
         ByVal previousState As IntPtr,
         ByVal length As IntPtr) As Integer
+
+    ''' <summary>
+    ''' TOKEN_PRIVILEGES com um único LUID_AND_ATTRIBUTES: PrivilegeCount, o LUID de 8 bytes e os
+    ''' atributos, alinhados em 4 bytes como no Win32.
+    ''' </summary>
+    <StructLayout(LayoutKind.Sequential, Pack:=4)>
+    Friend Structure TokenPrivileges
+        Public PrivilegeCount As Integer
+        Public Luid As Long
+        Public Attributes As Integer
+    End Structure
+
+    ''' <summary>
+    ''' Liga SeShutdownPrivilege no token do processo, para que o Windows aceite parar e reiniciar.
+    ''' </summary>
+    Public Sub ElevarPrevilegios()
+        Dim tokenHandle As IntPtr
+        Dim privilegios As New TokenPrivileges With {.PrivilegeCount = 1, .Attributes = PrivilegeEnabled}
+        OpenProcessToken(GetCurrentProcess(), TokenQuery Or AdjustPrivileges, tokenHandle)
+        LookupPrivilegeValue(Nothing, ShutdownPrivilege, privilegios.Luid)
+        AdjustTokenPrivileges(tokenHandle, False, privilegios, 0, IntPtr.Zero, IntPtr.Zero)
+    End Sub
 #End Region
 
     ''' <summary>
