@@ -869,6 +869,9 @@ FileIO.UIOption.AllDialogs, FileIO.RecycleOption.SendToRecycleBin)
                 Catch ex As Exception
 
                 End Try
+                ' Emptying the main folder also removes Pub and Relatorios, which the files below go to.
+                Confirmar_ou_criarPasta("C:\Allerel_Sistemas\Allerel_SistemasGESTOR\Pub")
+                Confirmar_ou_criarPasta("C:\Allerel_Sistemas\Allerel_SistemasGESTOR\Relatorios")
 
 
                 lbl_legenda_extrai.Text = "Instalando...!"

@@ -1,0 +1,20 @@
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' As pastas do sistema em C:\, que a biblioteca de caminhos (stubs/winpath) leva para a raiz.
+''' </summary>
+Public Module Pastas
+    Public Const Raiz As String = "C:\Allerel_Sistemas"
+    Public Const Principal As String = Raiz & "\Allerel_SistemasGESTOR"
+    Public Const Servidor As String = Raiz & "\SGV_Servidor"
+
+    ''' <summary>Apaga C:\Allerel_Sistemas e cria as pastas pedidas, vazias.</summary>
+    Public Sub Limpar(ParamArray criar As String())
+        ' Sob o Mono um caminho C:\ é relativo: a pasta corrente não pode ter "Update" no nome.
+        Environment.CurrentDirectory = "/"
+        If Directory.Exists(Raiz) Then Directory.Delete(Raiz, True)
+        For Each pasta In criar
+            Directory.CreateDirectory(pasta)
+        Next
+    End Sub
+End Module

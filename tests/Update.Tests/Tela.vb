@@ -1,0 +1,93 @@
+''' <summary>
+''' Roda os formulários de um teste como o programa os roda: numa thread STA com o seu laço de
+''' mensagens. A cada volta, responde as caixas que o código abre (Mensgem, MsgBox e MessageBox),
+''' guarda o texto de cada uma em Mensagens e fecha tudo quando Terminou diz que sim.
+''' </summary>
+Public Class Tela
+    Public ReadOnly Mensagens As New List(Of String)
+    ''' <summary>Resposta às perguntas Sim/Não.</summary>
+    Public Property Resposta As DialogResult = DialogResult.Yes
+    ''' <summary>Chamado a cada volta; True fecha os formulários abertos.</summary>
+    Public Property Terminou As Func(Of Boolean) = Function() False
+    ''' <summary>Chamado com cada formulário aberto que não é uma caixa de mensagem.</summary>
+    Public Property AoVer As Action(Of Form) = Sub(f)
+                                               End Sub
+
+    ' Uma só thread de tela para todos os testes, como no programa: sob o Mono, os eventos
+    ' assíncronos (WebClient, BackgroundWorker) não chegam a uma segunda thread de tela.
+    Private Shared ReadOnly trabalhos As New Concurrent.BlockingCollection(Of Action)
+    Private Shared ancora As Control
+    Private Shared threadDaTela As Threading.Thread
+    Private encerrada As Boolean
+
+    Private Shared Function IniciarThread() As Threading.Thread
+        Dim pronta As New Threading.ManualResetEvent(False)
+        Dim thread As New Threading.Thread(
+            Sub()
+                ancora = New Control
+                ancora.CreateControl()
+                pronta.Set()
+                For Each trabalho In trabalhos.GetConsumingEnumerable()
+                    trabalho()
+                Next
+            End Sub) With {.IsBackground = True}
+        thread.SetApartmentState(Threading.ApartmentState.STA)
+        thread.Start()
+        pronta.WaitOne()
+        Return thread
+    End Function
+
+    Public Sub Rodar(abrir As Action, Optional segundos As Integer = 60)
+        Dim falha As Exception = Nothing
+        Dim feito As New Threading.ManualResetEvent(False)
+        SyncLock trabalhos
+            If threadDaTela Is Nothing Then threadDaTela = IniciarThread()
+        End SyncLock
+        trabalhos.Add(Sub()
+                          Try
+                              abrir()
+                          Catch ex As Exception
+                              falha = ex
+                          Finally
+                              feito.Set()
+                          End Try
+                      End Sub)
+        ' As voltas vêm de fora: sob o Mono, um Application.Exit dentro de um ShowDialog para os
+        ' temporizadores da thread e deixa o laço de Application.Run rodando sem formulários.
+        Dim inicio = Date.Now
+        While Not feito.WaitOne(150)
+            If (Date.Now - inicio).TotalSeconds > segundos + 30 Then Throw New TimeoutException("Os formulários não fecharam.")
+            Dim esgotado = (Date.Now - inicio).TotalSeconds > segundos
+            ancora.BeginInvoke(Sub() Responder(esgotado))
+        End While
+        encerrada = True
+        If falha IsNot Nothing Then Throw New Exception("Falha na tela", falha)
+    End Sub
+
+    ''' <summary>Abre o formulário com ShowDialog e roda até Terminou ou o fim do prazo.</summary>
+    Public Sub Mostrar(criar As Func(Of Form), Optional segundos As Integer = 60)
+        Rodar(Sub() criar().ShowDialog(), segundos)
+    End Sub
+
+    Private Sub Responder(esgotado As Boolean)
+        If encerrada Then Return
+        For Each f In Application.OpenForms.Cast(Of Form).ToList()
+            If TypeOf f Is Update.Mensgem Then
+                Dim m = DirectCast(f, Update.Mensgem)
+                Mensagens.Add(m.Texto.Text)
+                If m.ButaoSim.Visible AndAlso Resposta = DialogResult.Yes Then m.ButaoSim.PerformClick() Else m.Close()
+            ElseIf f.GetType().Name = "MessageBoxForm" Then
+                Mensagens.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+                f.DialogResult = Resposta
+            Else
+                AoVer.Invoke(f)
+            End If
+        Next
+        If esgotado OrElse Terminou.Invoke() Then
+            For Each f In Application.OpenForms.Cast(Of Form).Reverse().ToList()
+                f.Close()
+            Next
+        End If
+        If Application.OpenForms.Count = 0 Then Application.ExitThread()
+    End Sub
+End Class
