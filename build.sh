@@ -25,6 +25,7 @@ build() {
 standins() {
   eval "$(bash "$repo/stubs/cloud-setup.sh" | grep '=')"
   export STANDINS_DIR CLOUD_FILES_DIR FTP_DIR CLOUD_DB
+  eval "$(bash "$repo/stubs/SqlExpress/start.sh" "$STANDINS_DIR/sqlexpress")"
   bash "$repo/stubs/rundata.sh"
 }
 
@@ -53,5 +54,6 @@ case "${1:-test}" in
     ;;
   stop)
     bash "$repo/stubs/cloud-setup.sh" stop
+    bash "$repo/stubs/SqlExpress/start.sh" stop
     ;;
 esac

@@ -456,7 +456,7 @@ Partial Public Class frmMain
             If File.Exists(dir) = False Then
                 Directory.CreateDirectory(dir)
             End If
-            Dim StrUrl = "ftp://203.0.113.10/GESOR_Updates/@banco_remoto.bak"
+            Dim StrUrl = "ftp://" & nome_server & "/GESOR_Updates/@banco_remoto.bak"
             Dim Stroutro = Username
             Dim StrPassword = Password
             Dim downloader As New WebClient()
@@ -518,7 +518,7 @@ Partial Public Class frmMain
             If File.Exists(dir) = False Then
                 Directory.CreateDirectory(dir)
             End If
-            Dim StrUrl = "ftp://203.0.113.10/GESOR_Updates/" & nome_do_backup
+            Dim StrUrl = "ftp://" & nome_server & "/GESOR_Updates/" & nome_do_backup
             Dim Stroutro = Username
             Dim StrPassword = Password
             Dim downloader As New WebClient()

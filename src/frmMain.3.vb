@@ -136,7 +136,7 @@ Partial Public Class frmMain
         Dim frmInstalar As New INSTALAR
         frmInstalar.DONWLOAD_AUTOMATICO = True
         frmInstalar.InstalarServidor = False
-        frmInstalar.NOVA_INSTALACAO = False
+        frmInstalar.NOVA_INSTALACAO = True
         frmInstalar.ShowDialog()
     End Sub
 

@@ -18,3 +18,17 @@ Public Module Pastas
         Next
     End Sub
 End Module
+
+''' <summary>Os stand-ins: a pasta do FTP e a instância .\SQLEXPRESS.</summary>
+Public Module Servicos
+    Public ReadOnly PastaFtp As String = If(Environment.GetEnvironmentVariable("FTP_DIR"), "/var/lib/update-standins/ftp")
+
+    ''' <summary>O primeiro valor de uma consulta ao banco, pela conta do Windows como o programa.</summary>
+    Public Function Consultar(banco As String, sql As String) As Object
+        Using conexao As New SqlClient.SqlConnection("Data Source=.\SqlExpress;Initial Catalog=" & banco & ";Integrated Security=True;Pooling=False"),
+              comando As New SqlClient.SqlCommand(sql, conexao)
+            conexao.Open()
+            Return comando.ExecuteScalar()
+        End Using
+    End Function
+End Module

@@ -18,7 +18,7 @@ Public Class Tela
     Private Shared ReadOnly trabalhos As New Concurrent.BlockingCollection(Of Action)
     Private Shared ancora As Control
     Private Shared threadDaTela As Threading.Thread
-    Private encerrada As Boolean
+    Private encerrada, viuFormulario As Boolean
 
     Private Shared Function IniciarThread() As Threading.Thread
         Dim pronta As New Threading.ManualResetEvent(False)
@@ -43,6 +43,11 @@ Public Class Tela
         SyncLock trabalhos
             If threadDaTela Is Nothing Then threadDaTela = IniciarThread()
         End SyncLock
+        ' Espera fecharem os formulários que o teste anterior deixou noutras threads.
+        For i = 1 To 100
+            If Application.OpenForms.Count = 0 Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
         trabalhos.Add(Sub()
                           Try
                               abrir()
@@ -85,9 +90,15 @@ Public Class Tela
         Next
         If esgotado OrElse Terminou.Invoke() Then
             For Each f In Application.OpenForms.Cast(Of Form).Reverse().ToList()
-                f.Close()
+                ' O BackgroundWorker do programa abre formulários noutra thread.
+                If f.InvokeRequired Then f.BeginInvoke(New Action(AddressOf f.Close)) Else f.Close()
             Next
         End If
-        If Application.OpenForms.Count = 0 Then Application.ExitThread()
+        ' Fechar o formulário principal de dentro de um laço aninhado não encerra o Application.Run no Mono.
+        If Application.OpenForms.Count > 0 Then
+            viuFormulario = True
+        ElseIf viuFormulario Then
+            Application.ExitThread()
+        End If
     End Sub
 End Class
