@@ -4,7 +4,7 @@
 ''' </summary>
 Public Class InstalacaoTests
     ''' <summary>Mostra frmMain sem SGV_Servidor, clica "Configurar" e espera o assistente abrir.</summary>
-    Private Function Configurar(Optional remoto As Boolean = False) As (Tela As Tela, Assistente As Boolean)
+    Private Function Configurar(Optional remoto As Boolean = False, Optional esperarAssistente As Boolean = True) As (Tela As Tela, Assistente As Boolean)
         Limpar()
         Dim form As Update.frmMain = Nothing
         Dim clicou = False, assistente = False, cliqueTerminou = False
@@ -20,7 +20,7 @@ Public Class InstalacaoTests
                              cliqueTerminou = True
                          End If
                      End Sub,
-            .Terminou = Function() cliqueTerminou}
+            .Terminou = Function() cliqueTerminou AndAlso (assistente OrElse Not esperarAssistente)}
         tela.Rodar(Sub()
                        form = New Update.frmMain
                        Application.Run(form)
@@ -49,7 +49,7 @@ Public Class InstalacaoTests
     Public Sub Senha_de_FTP_errada_mostra_o_erro_e_nao_abre_o_assistente()
         Nuvem.Executar("UPDATE Seguranca_ftp SET Password = 'errada'")
         Try
-            Dim visto = Configurar()
+            Dim visto = Configurar(esperarAssistente:=False)
             Assert.False(visto.Assistente)
             Assert.StartsWith("Erro ao tentar baixar", visto.Tela.Mensagens.First())
             Assert.False(File.Exists(Principal & "\@bd_conexoes.bak"))
