@@ -204,11 +204,97 @@ Sair:
 
     Private Sub Marcar_servidor()
         Label3.ForeColor = Color.White
+        MetroButton2.BackgroundImage = pic_marcado.BackgroundImage
+        MetroButton4.BackgroundImage = pic_desmarcado.BackgroundImage
     End Sub
 
     Private Sub Marcar_terminal()
-
+        MetroButton4.BackgroundImage = pic_marcado.BackgroundImage
+        MetroButton2.BackgroundImage = pic_desmarcado.BackgroundImage
     End Sub
+
+    ' As imagens MetroButton2 e MetroButton4 ficam sobre rd_servidor e rd_terminal: o clique escolhe o papel.
+    Private Sub MetroButton2_Click_1(sender As Object, e As EventArgs) Handles MetroButton2.Click
+        rd_servidor.Checked = True
+    End Sub
+
+    Private Sub MetroButton4_Click_1(sender As Object, e As EventArgs) Handles MetroButton4.Click
+        rd_terminal.Checked = True
+    End Sub
+
+    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
+        Conectar_ao_servidor()
+    End Sub
+
+    ' As páginas MetroPanel2 (versão do SQL Server) e MetroPanel3 (bancos de dados) ganham o lugar da primeira.
+    Private Sub Mostrar_pagina(pagina As Control)
+        pagina.Bounds = MetroPanel5.Bounds
+        pagina.BringToFront()
+    End Sub
+
+    Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
+        Mostrar_pagina(MetroPanel2)
+    End Sub
+
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+        MetroPanel5.BringToFront()
+    End Sub
+
+    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
+        Mostrar_pagina(MetroPanel3)
+    End Sub
+
+    Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
+        Mostrar_pagina(MetroPanel2)
+    End Sub
+
+    Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click
+        btn_fehcar.PerformClick()
+    End Sub
+
+    Private Sub btn_concluir_instalacao_Click(sender As Object, e As EventArgs) Handles btn_concluir_instalacao.Click
+        Finalizar_detalhes_instalacao()
+    End Sub
+
+    Private Sub lbl_legenda_mostrar_Click(sender As Object, e As EventArgs) Handles lbl_legenda_mostrar.Click
+        lbl_legenda_mostrar.Visible = False
+    End Sub
+
+    Private Sub MetroRadioButton3_CheckedChanged(sender As Object, e As EventArgs) Handles MetroRadioButton3.CheckedChanged
+        If MetroRadioButton3.Checked Then Restaurar_com_witmov(txt_nome_do_banco_de_dados.Text)
+    End Sub
+
+    Private Sub MetroRadioButton4_CheckedChanged(sender As Object, e As EventArgs) Handles MetroRadioButton4.CheckedChanged
+        If MetroRadioButton4.Checked Then
+            Restaurar_banco_de_dados_modo_replacy(txt_nome_do_banco_de_dados.Text, "", btn_marcar_sqlserver_2014.BackgroundImage IsNot Nothing,
+                                                  btn_marcar_sqlserver_2019.BackgroundImage IsNot Nothing)
+        End If
+    End Sub
+
+    ' "Configurar" (coluna AÇÃO) executa o ajuste da configuração da linha e mostra o novo ESTADO.
+    Private Sub DataGridView1_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellContentClick
+        If e.RowIndex < 0 OrElse e.ColumnIndex <> Column8.Index Then Return
+        Dim feito As Boolean
+        Select Case CStr(DataGridView1.Rows(e.RowIndex).Cells(0).Value)
+            Case "Regra de firewall do ERP"
+                feito = Criar_regra_firewal_para_erp("Allerel_SistemasGESTOR", "Acesso ao ERP", "C:\Allerel_Sistemas\Allerel_SistemasGESTOR\Allerel_SistemasGESTOR.exe",
+                                                     NetFwTypeLib.NET_FW_RULE_DIRECTION_.NET_FW_RULE_DIR_IN, NetFwTypeLib.NET_FW_ACTION_.NET_FW_ACTION_ALLOW)
+            Case "Regra de firewall do SQL Server"
+                feito = Criar_regra_para_porta_sql_server("SQL Server 1433", "Acesso ao SQL Server", 1433)
+            Case "Compartilhamento da pasta Allerel_Sistemas"
+                feito = Compartilhar_pasta_rais_do_erp("C:\Allerel_Sistemas")
+            Case "Logon sa com senha"
+                feito = If(MetroCheckBox2.Checked, Alterar_senha_tentativaa_versao_antiga(), Alterar_senha_tentativaa_1())
+            Case "Banco de Conexões"
+                criar_banco_de_Conexoes_clique()
+                feito = Testar_conexa_conecct()
+            Case Else
+                Iniciar_validar()
+                Return
+        End Select
+        DataGridView1.Rows(e.RowIndex).Cells(1).Value = If(feito, "Configurado", "Não configurado")
+    End Sub
+
 
     Public Function Pingar_servidor(ByVal nome_do_servidor As String) As Boolean
         Try

@@ -35,7 +35,8 @@ mkdir -p "$state" "$files" "$ftp" "$pki"
 # (a) every host name of an http://, https:// or ftp:// address in src/*.vb, except raw IP addresses
 names=$(grep -ohE '(https?|ftp)://[^/"'"'"' <>]+' "$repo"/src/*.vb | sed -E 's#^[a-zA-Z]+://##; s#^.*@##; s#:[0-9]+$##' \
   | tr 'A-Z' 'a-z' | grep -vE '^[0-9.]+$' | sort -u | tr '\n' ' ' | sed 's/ $//')
-{ grep -v '# update-standins$' /etc/hosts || true; echo "127.0.0.1 $names # update-standins"; } > "$state/hosts.new"
+# this machine's own name too, first, so that the terminal reaches the server named in the cloud on loopback
+{ echo "127.0.0.1 $names $(hostname) # update-standins"; grep -v '# update-standins$' /etc/hosts || true; } > "$state/hosts.new"
 cat "$state/hosts.new" > /etc/hosts; rm -f "$state/hosts.new"
 
 # (b) local CA (made once) and a server certificate for those names (made again when the names change)
