@@ -9,10 +9,10 @@ repo=$(cd "$(dirname "$0")" && pwd)
 preload=$repo/stubs/winpath/winpath.so
 
 install() {
-  if ! command -v mono >/dev/null || ! command -v xvfb-run >/dev/null || ! dpkg -s gss-ntlmssp python3-pyftpdlib >/dev/null 2>&1; then
+  if ! command -v mono >/dev/null || ! command -v xvfb-run >/dev/null || ! dpkg -s gss-ntlmssp python3-pyftpdlib curl >/dev/null 2>&1; then
     apt-get update -qq
     DEBIAN_FRONTEND=noninteractive apt-get install -y -qq mono-complete xvfb xauth imagemagick gss-ntlmssp \
-      python3-pyftpdlib ca-certificates openssl gcc >/dev/null
+      python3-pyftpdlib ca-certificates openssl gcc curl >/dev/null
   fi
 }
 

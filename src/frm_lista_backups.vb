@@ -740,7 +740,7 @@ Public Class frm_lista_backups
         lbl_logicalnamemdf.Text = lbl_logicalnamemdf_
         lbl_logicalnamelog.Text = lbl_logicalnamelog_
         Label10.Text = Label10_
-        Label7.Text = Label7_
+        Label9.Text = Label7_
     End Sub
 
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click

@@ -42,3 +42,16 @@ bak @bd_conexoes.bak Conec_sql Conec_sql Conec_sql_log "CREATE TABLE [dbo].[TB_C
 INSERT INTO TB_CN (ID, EMPRESA, CNPJ, SERVIDOR, XML) VALUES (1, 'Loja Modelo', '11222333000181', 'SERVIDOR', '_loja_modelo')"
 bak @banco.bak @banco @banco @banco_log "CREATE TABLE Modelo (Origem varchar(20)); INSERT INTO Modelo VALUES ('local')"
 bak @banco_remoto.bak @banco @banco @banco_log "CREATE TABLE Modelo (Origem varchar(20)); INSERT INTO Modelo VALUES ('remoto')"
+
+# The cloud backups that frm_lista_backups lists and restores, for the client 55666777000188 (FinalizarInstalacao
+# passes the database name as both CNPJ and name): gzip-compressed backups in the FTP folder's
+# Diretorio_de_backup/<name>, the time in the name's last seven characters (HHmm.gz), one with the logical files
+# _<name>/_<name>_log (restored at the first try), one with LojaAntiga_Dados/LojaAntiga_Log (restored with the names
+# RESTORE FILELISTONLY reads); and their Executa_backup rows in the cloud stand-in, older rows of the client deleted.
+cliente=55666777000188
+rm -rf "$ftp/Diretorio_de_backup/$cliente"; mkdir -p "$ftp/Diretorio_de_backup/$cliente"
+bak ../Diretorio_de_backup/$cliente/copia_${cliente}_20240315_1230 _$cliente _$cliente _${cliente}_log "CREATE TABLE Origem (Copia varchar(20)); INSERT INTO Origem VALUES ('primeira')"
+bak ../Diretorio_de_backup/$cliente/LojaAntiga_20240320_0915 LojaAntiga LojaAntiga_Dados LojaAntiga_Log "CREATE TABLE Origem (Copia varchar(20)); INSERT INTO Origem VALUES ('antiga')"
+gzip -n "$ftp/Diretorio_de_backup/$cliente"/*
+curl -sS --fail --data-binary "DELETE FROM Executa_backup WHERE cnpj_cliente = '$cliente'; INSERT INTO Executa_backup (cnpj_cliente, data_backup, nome_backup, CHAVE_DE_RESTAURACAO, situacao) VALUES ('$cliente', '2024-03-15 12:30:00', 'copia_${cliente}_20240315_1230.gz', '$cliente', 'CONCLUIDO'), ('$cliente', '2024-03-20 09:15:00', 'LojaAntiga_20240320_0915.gz', '$cliente', 'CONCLUIDO')" \
+  https://www.backupcloud.example/CLOUD_CNPJ_LISTA/lista.php >/dev/null

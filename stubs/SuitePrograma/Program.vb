@@ -3,8 +3,10 @@
 ' as a line of started.log beside itself.
 Module Program
     Sub Main(args As String())
+        ' Started by a C:\ path, Mono gives that path as it is: split it at "\" as well as at "/".
         Dim exe = System.Reflection.Assembly.GetEntryAssembly().Location
-        File.AppendAllText(Path.Combine(Path.GetDirectoryName(exe), "started.log"),
-                           Path.GetFileName(exe) & "|" & Environment.CurrentDirectory & "|" & String.Join(" ", args) & Environment.NewLine)
+        Dim pasta = exe.Substring(0, Math.Max(exe.LastIndexOf("/"c), exe.LastIndexOf("\"c)))
+        File.AppendAllText(pasta & "/started.log",
+                           exe.Substring(pasta.Length + 1) & "|" & Environment.CurrentDirectory & "|" & String.Join(" ", args) & Environment.NewLine)
     End Sub
 End Module

@@ -43,7 +43,7 @@ Public Class AtualizacaoTests
         Assert.False(File.Exists(Raiz & "\Atualizador\ARQUIVOS.Zip"))
 
         Dim programa = If(New Update.INSTALAR().VerificarSeEServidor(), "UpdateBanco.exe", "Allerel_SistemasGESTOR.exe")
-        Assert.StartsWith(Principal & "\" & programa & "|", File.ReadAllText(registro))
+        Assert.StartsWith(programa & "|", File.ReadAllText(registro))
     End Sub
 
     <Fact>

@@ -31,4 +31,12 @@ Public Module Servicos
             Return comando.ExecuteScalar()
         End Using
     End Function
+
+    ''' <summary>Roda um comando no banco; um erro (DROP de um banco que não existe) é ignorado.</summary>
+    Public Sub Executar_no_banco(banco As String, sql As String)
+        Try
+            Consultar(banco, sql)
+        Catch ex As SqlClient.SqlException
+        End Try
+    End Sub
 End Module
