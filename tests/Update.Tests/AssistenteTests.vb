@@ -43,7 +43,7 @@ Public Class AssistenteTests
         Const nome = "lojaservidor"
         Preparar(nome)
         Nuvem.Executar("INSERT INTO Executa_backup (cnpj_cliente, data_backup, nome_backup, CHAVE_DE_RESTAURACAO, situacao) VALUES ('" & nome & "', '2026-12-01', '" & nome & "_1230.gz', '" & nome & "', 'OK')")
-        Dim paginas As New List(Of Boolean), lista = False
+        Dim paginas As New List(Of Boolean), lista = False, linhas = 0
         Dim tela = Assistente(
             Sub(f)
                 f.MetroButton2.PerformClick()
@@ -63,6 +63,7 @@ Public Class AssistenteTests
                 SqlClient.SqlConnection.ClearAllPools()
                 Clicar(f.Label6)
                 Clicar(f.Label7)
+                linhas = CInt(Consultar("Conec_sql", "SELECT count(*) FROM TB_CN"))
                 f.btn_concluir_instalacao.PerformClick()
             End Sub,
             Sub(f)
@@ -73,6 +74,7 @@ Public Class AssistenteTests
         Assert.Contains("O Banco de dados { _" & nome & " } já existe!", tela.Mensagens)
         Assert.Equal("local", Consultar("_" & nome, "SELECT Origem FROM Modelo"))
         Assert.Equal("Loja Servidor", Consultar("Conec_sql", "SELECT EMPRESA FROM TB_CN WHERE CNPJ = '" & nome & "'"))
+        Assert.Equal(linhas + 1, Consultar("Conec_sql", "SELECT ID FROM TB_CN WHERE CNPJ = '" & nome & "'"))
         Assert.StartsWith(nome & vbNewLine & Maquina & vbCrLf & "MDE=1", File.ReadAllText(Servidor & "\Servidor_sql_server.txt").TrimStart(ChrW(&HFEFF)))
         Assert.Contains("""SERVIDOR"":""" & Maquina & """", Nuvem.Executar("SELECT * FROM Conexoes_clientes_tb_Conect WHERE Nome_banco_de_dados = '" & nome & "'"))
         Assert.True(lista)
@@ -121,5 +123,71 @@ Public Class AssistenteTests
         Dim tela = Assistente(Sub(f) Clicar(f.Label6))
         Assert.Equal({"Informe o cnpj da empresa"}, tela.Mensagens)
         Assert.Throws(Of SqlClient.SqlException)(Function() Consultar("_", "SELECT 1"))
+    End Sub
+End Class
+
+''' <summary>As regras em que os passos do assistente se apoiam.</summary>
+Public Class RegrasDoAssistenteTests
+    Private Shared Sub NoAssistente(passos As Action(Of Update.FinalizarInstalacao))
+        Dim tela As New Tela
+        tela.Rodar(Sub()
+                       Dim form As New Update.FinalizarInstalacao
+                       AddHandler form.Shown, Sub() form.BeginInvoke(Sub()
+                                                                         passos(form)
+                                                                         form.Close()
+                                                                     End Sub)
+                       form.ShowDialog()
+                   End Sub, 60)
+    End Sub
+
+    <Fact>
+    Public Sub A_versao_marcada_escolhe_a_pasta_DATA_do_restore()
+        Limpar(Principal)
+        File.Copy(PastaFtp & "/GESOR_Updates/@banco.bak", Principal & "\@banco.bak")
+        Const dados = "C:\Program Files\Microsoft SQL Server\{0}.SQLEXPRESS\MSSQL\DATA\_versoes.mdf"
+        Dim criados As New List(Of Boolean)
+        NoAssistente(Sub(f)
+                         f.txt_nome_do_banco_de_dados.Text = "versoes"
+                         For Each marca In {f.btn_marcar_sqlserver_2022, f.btn_marcar_sqlserver_2014}
+                             Executar_no_banco("master", "DROP DATABASE [_versoes]")
+                             marca.PerformClick()
+                             f.criar_database_modo_padrao()
+                             criados.Add(File.Exists(String.Format(dados, If(marca Is f.btn_marcar_sqlserver_2022, "MSSQL16", "MSSQL12"))))
+                         Next
+                     End Sub)
+        Assert.Equal({True, True}, criados)
+    End Sub
+
+    <Fact>
+    Public Sub Os_arquivos_de_configuracao_do_servidor_do_terminal_e_da_vpn()
+        Limpar(Servidor)
+        Dim conteudos As New List(Of String)
+        NoAssistente(Sub(f)
+                         f.Definir_config_arq_txt_servidor("loja" & vbNewLine & "PC01", "Servidor_sql_server")
+                         conteudos.Add(File.ReadAllText(Servidor & "\Servidor_sql_server.txt"))
+                         f.Definir_config_arq_txt_terminal("loja" & vbNewLine & "PC01", "Servidor_sql_server")
+                         conteudos.Add(File.ReadAllText(Servidor & "\Servidor_sql_server.txt"))
+                         f.Definir_config_arq_txt_terminal_via_acesso_vpn("loja" & vbNewLine & "PC01", "Servidor_sql_server")
+                         conteudos.Add(File.ReadAllText(Servidor & "\Servidor_sql_server.txt"))
+                     End Sub)
+        Dim comum = "loja" & vbNewLine & "PC01" & vbCrLf & "MDE={0}" & vbCrLf & "PORTA DA BALANCA = COM1" & vbCrLf & "EXECUTA BACKUP = SIM"
+        Assert.Equal({String.Format(comum, 1), String.Format(comum, 0), String.Format(comum, 0) & vbCrLf & "ACESSO VIA VPN TUNNEL = SIM"},
+                     conteudos.Select(Function(c) c.TrimStart(ChrW(&HFEFF))))
+    End Sub
+
+    <Fact>
+    Public Sub Os_radios_mostram_o_botao_as_marcas_e_as_configuracoes_do_papel()
+        Limpar()
+        Dim terminal, servidor As (Conectar As Boolean, Avancar As Boolean, Fantasia As Boolean, Marca As Boolean, Linhas As Integer, Aviso As Boolean)
+        NoAssistente(Sub(f)
+                         Dim ver = Function() (f.Button3.Visible, f.Button4.Visible, f.txt_nome_fantasia.Enabled,
+                                               f.MetroButton2.BackgroundImage Is f.pic_marcado.BackgroundImage, f.DataGridView1.Rows.Count, f.lbl_legenda_mostrar.Visible)
+                         f.rd_terminal.Checked = True
+                         terminal = ver()
+                         f.rd_servidor.Checked = True
+                         servidor = ver()
+                     End Sub)
+        Assert.Equal((True, False, False, False, 1, False), terminal)
+        Assert.Equal((False, True, True, True, 6, False), servidor)
     End Sub
 End Class
