@@ -10,13 +10,7 @@ Public Class AlertDialog
     End Sub
 
     Public Sub ShowMessageBox_sucesso()
-        Using ms As New Mensgem
-            ms.tipo_sucesso1 = True
-            ms.Text = "SUCESSO!"
-            ms.Texto.Text = texto
-            ms.ButaoSim.Visible = False
-            ms.ShowDialog()
-        End Using
+        _Sucesso(texto, False)
     End Sub
 
     Public Sub ShowMessageBox_alerta()

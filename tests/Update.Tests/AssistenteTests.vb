@@ -24,7 +24,7 @@ Public Class AssistenteTests
     End Sub
 
     ''' <summary>Abre o assistente e roda os passos no Shown; devolve a tela com as mensagens.</summary>
-    Private Function Assistente(passos As Action(Of Update.FinalizarInstalacao), Optional aoVer As Action(Of Form) = Nothing) As Tela
+    Friend Shared Function Assistente(passos As Action(Of Update.FinalizarInstalacao), Optional aoVer As Action(Of Form) = Nothing) As Tela
         Dim tela As New Tela
         If aoVer IsNot Nothing Then tela.AoVer = aoVer
         tela.Rodar(Sub()
@@ -97,22 +97,18 @@ Public Class AssistenteTests
         Preparar(nome)
         Executar_no_banco("master", "CREATE DATABASE [_" & nome & "]")
         Dim legenda = ""
-        Assistente(Sub(f)
-                       f.MetroButton4.PerformClick()
-                       f.txt_nome_do_banco_de_dados.Text = nome
-                       f.Button3.PerformClick()
-                       legenda = f.lbl_legenda_mostrar.Text
-                   End Sub)
+        Dim conectar = Sub() Assistente(Sub(f)
+                                            f.MetroButton4.PerformClick()
+                                            f.txt_nome_do_banco_de_dados.Text = nome
+                                            f.Button3.PerformClick()
+                                            legenda = f.lbl_legenda_mostrar.Text
+                                        End Sub)
+        conectar()
         Assert.Equal("Servidor ainda não configurado(!), Configure o Servidor Antes", legenda)
         Assert.False(File.Exists(Servidor & "\Servidor_sql_server.txt"))
 
         Nuvem.Executar("INSERT INTO Conexoes_clientes_tb_Conect (Nome_banco_de_dados, ID, EMPRESA, CNPJ, SERVIDOR, XML) VALUES ('" & nome & "', 1, 'Loja Terminal', '" & nome & "', '" & Maquina & "', 'C:&Allerel_Sistemas&')")
-        Assistente(Sub(f)
-                       f.MetroButton4.PerformClick()
-                       f.txt_nome_do_banco_de_dados.Text = nome
-                       f.Button3.PerformClick()
-                       legenda = f.lbl_legenda_mostrar.Text
-                   End Sub)
+        conectar()
         Assert.Equal("Sevidor Localizado! {{ Sucesso! }}...", legenda)
         Assert.StartsWith(nome & vbNewLine & Maquina & vbCrLf & "MDE=0", File.ReadAllText(Servidor & "\Servidor_sql_server.txt").TrimStart(ChrW(&HFEFF)))
     End Sub
@@ -128,33 +124,21 @@ End Class
 
 ''' <summary>As regras em que os passos do assistente se apoiam.</summary>
 Public Class RegrasDoAssistenteTests
-    Private Shared Sub NoAssistente(passos As Action(Of Update.FinalizarInstalacao))
-        Dim tela As New Tela
-        tela.Rodar(Sub()
-                       Dim form As New Update.FinalizarInstalacao
-                       AddHandler form.Shown, Sub() form.BeginInvoke(Sub()
-                                                                         passos(form)
-                                                                         form.Close()
-                                                                     End Sub)
-                       form.ShowDialog()
-                   End Sub, 60)
-    End Sub
-
     <Fact>
     Public Sub A_versao_marcada_escolhe_a_pasta_DATA_do_restore()
         Limpar(Principal)
         File.Copy(PastaFtp & "/GESOR_Updates/@banco.bak", Principal & "\@banco.bak")
         Const dados = "C:\Program Files\Microsoft SQL Server\{0}.SQLEXPRESS\MSSQL\DATA\_versoes.mdf"
         Dim criados As New List(Of Boolean)
-        NoAssistente(Sub(f)
-                         f.txt_nome_do_banco_de_dados.Text = "versoes"
-                         For Each marca In {f.btn_marcar_sqlserver_2022, f.btn_marcar_sqlserver_2014}
-                             Executar_no_banco("master", "DROP DATABASE [_versoes]")
-                             marca.PerformClick()
-                             f.criar_database_modo_padrao()
-                             criados.Add(File.Exists(String.Format(dados, If(marca Is f.btn_marcar_sqlserver_2022, "MSSQL16", "MSSQL12"))))
-                         Next
-                     End Sub)
+        AssistenteTests.Assistente(Sub(f)
+                                       f.txt_nome_do_banco_de_dados.Text = "versoes"
+                                       For Each marca In {f.btn_marcar_sqlserver_2022, f.btn_marcar_sqlserver_2014}
+                                           Executar_no_banco("master", "DROP DATABASE [_versoes]")
+                                           marca.PerformClick()
+                                           f.criar_database_modo_padrao()
+                                           criados.Add(File.Exists(String.Format(dados, If(marca Is f.btn_marcar_sqlserver_2022, "MSSQL16", "MSSQL12"))))
+                                       Next
+                                   End Sub)
         Assert.Equal({True, True}, criados)
     End Sub
 
@@ -162,14 +146,14 @@ Public Class RegrasDoAssistenteTests
     Public Sub Os_arquivos_de_configuracao_do_servidor_do_terminal_e_da_vpn()
         Limpar(Servidor)
         Dim conteudos As New List(Of String)
-        NoAssistente(Sub(f)
-                         f.Definir_config_arq_txt_servidor("loja" & vbNewLine & "PC01", "Servidor_sql_server")
-                         conteudos.Add(File.ReadAllText(Servidor & "\Servidor_sql_server.txt"))
-                         f.Definir_config_arq_txt_terminal("loja" & vbNewLine & "PC01", "Servidor_sql_server")
-                         conteudos.Add(File.ReadAllText(Servidor & "\Servidor_sql_server.txt"))
-                         f.Definir_config_arq_txt_terminal_via_acesso_vpn("loja" & vbNewLine & "PC01", "Servidor_sql_server")
-                         conteudos.Add(File.ReadAllText(Servidor & "\Servidor_sql_server.txt"))
-                     End Sub)
+        AssistenteTests.Assistente(Sub(f)
+                                       f.Definir_config_arq_txt_servidor("loja" & vbNewLine & "PC01", "Servidor_sql_server")
+                                       conteudos.Add(File.ReadAllText(Servidor & "\Servidor_sql_server.txt"))
+                                       f.Definir_config_arq_txt_terminal("loja" & vbNewLine & "PC01", "Servidor_sql_server")
+                                       conteudos.Add(File.ReadAllText(Servidor & "\Servidor_sql_server.txt"))
+                                       f.Definir_config_arq_txt_terminal_via_acesso_vpn("loja" & vbNewLine & "PC01", "Servidor_sql_server")
+                                       conteudos.Add(File.ReadAllText(Servidor & "\Servidor_sql_server.txt"))
+                                   End Sub)
         Dim comum = "loja" & vbNewLine & "PC01" & vbCrLf & "MDE={0}" & vbCrLf & "PORTA DA BALANCA = COM1" & vbCrLf & "EXECUTA BACKUP = SIM"
         Assert.Equal({String.Format(comum, 1), String.Format(comum, 0), String.Format(comum, 0) & vbCrLf & "ACESSO VIA VPN TUNNEL = SIM"},
                      conteudos.Select(Function(c) c.TrimStart(ChrW(&HFEFF))))
@@ -179,14 +163,14 @@ Public Class RegrasDoAssistenteTests
     Public Sub Os_radios_mostram_o_botao_as_marcas_e_as_configuracoes_do_papel()
         Limpar()
         Dim terminal, servidor As (Conectar As Boolean, Avancar As Boolean, Fantasia As Boolean, Marca As Boolean, Linhas As Integer, Aviso As Boolean)
-        NoAssistente(Sub(f)
-                         Dim ver = Function() (f.Button3.Visible, f.Button4.Visible, f.txt_nome_fantasia.Enabled,
-                                               f.MetroButton2.BackgroundImage Is f.pic_marcado.BackgroundImage, f.DataGridView1.Rows.Count, f.lbl_legenda_mostrar.Visible)
-                         f.rd_terminal.Checked = True
-                         terminal = ver()
-                         f.rd_servidor.Checked = True
-                         servidor = ver()
-                     End Sub)
+        AssistenteTests.Assistente(Sub(f)
+                                       Dim ver = Function() (f.Button3.Visible, f.Button4.Visible, f.txt_nome_fantasia.Enabled,
+                                                             f.MetroButton2.BackgroundImage Is f.pic_marcado.BackgroundImage, f.DataGridView1.Rows.Count, f.lbl_legenda_mostrar.Visible)
+                                       f.rd_terminal.Checked = True
+                                       terminal = ver()
+                                       f.rd_servidor.Checked = True
+                                       servidor = ver()
+                                   End Sub)
         Assert.Equal((True, False, False, False, 1, False), terminal)
         Assert.Equal((False, True, True, True, 6, False), servidor)
     End Sub

@@ -1,12 +1,10 @@
 ''' <summary>
 ''' Roda os formulários de um teste como o programa os roda: numa thread STA com o seu laço de
 ''' mensagens. A cada volta, responde as caixas que o código abre (Mensgem, MsgBox e MessageBox),
-''' guarda o texto de cada uma em Mensagens e fecha tudo quando Terminou diz que sim.
+''' responde Sim às perguntas, guarda o texto de cada uma em Mensagens e fecha tudo quando Terminou diz que sim.
 ''' </summary>
 Public Class Tela
     Public ReadOnly Mensagens As New List(Of String)
-    ''' <summary>Resposta às perguntas Sim/Não.</summary>
-    Public Property Resposta As DialogResult = DialogResult.Yes
     ''' <summary>Chamado a cada volta; True fecha os formulários abertos.</summary>
     Public Property Terminou As Func(Of Boolean) = Function() False
     ''' <summary>Chamado com cada formulário aberto que não é uma caixa de mensagem.</summary>
@@ -69,21 +67,16 @@ Public Class Tela
         If falha IsNot Nothing Then Throw New Exception("Falha na tela", falha)
     End Sub
 
-    ''' <summary>Abre o formulário com ShowDialog e roda até Terminou ou o fim do prazo.</summary>
-    Public Sub Mostrar(criar As Func(Of Form), Optional segundos As Integer = 60)
-        Rodar(Sub() criar().ShowDialog(), segundos)
-    End Sub
-
     Private Sub Responder(esgotado As Boolean)
         If encerrada Then Return
         For Each f In Application.OpenForms.Cast(Of Form).ToList()
             If TypeOf f Is Update.Mensgem Then
                 Dim m = DirectCast(f, Update.Mensgem)
                 Mensagens.Add(m.Texto.Text)
-                If m.ButaoSim.Visible AndAlso Resposta = DialogResult.Yes Then m.ButaoSim.PerformClick() Else m.Close()
+                If m.ButaoSim.Visible Then m.ButaoSim.PerformClick() Else m.Close()
             ElseIf f.GetType().Name = "MessageBoxForm" Then
                 Mensagens.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
-                f.DialogResult = Resposta
+                f.DialogResult = DialogResult.Yes
             Else
                 AoVer.Invoke(f)
             End If
