@@ -32,7 +32,7 @@ Public Class Mensgem
 
     End Sub
 
-    Private Sub ButaoOK_Click(sender As Object, e As EventArgs)
+    Private Sub ButaoOK_Click(sender As Object, e As EventArgs) Handles Button1.Click
         RESPOSTA = False
         Close()
     End Sub

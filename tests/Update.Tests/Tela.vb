@@ -1,7 +1,7 @@
 ''' <summary>
 ''' Roda os formulários de um teste como o programa os roda: numa thread STA com o seu laço de
 ''' mensagens. A cada volta, responde as caixas que o código abre (Mensgem, MsgBox e MessageBox),
-''' responde Sim às perguntas, guarda o texto de cada uma em Mensagens e fecha tudo quando Terminou diz que sim.
+''' clica Sim nas perguntas e ok nas outras Mensgem, guarda o texto de cada uma em Mensagens e fecha tudo quando Terminou diz que sim.
 ''' </summary>
 Public Class Tela
     Public ReadOnly Mensagens As New List(Of String)
@@ -73,7 +73,7 @@ Public Class Tela
             If TypeOf f Is Update.Mensgem Then
                 Dim m = DirectCast(f, Update.Mensgem)
                 Mensagens.Add(m.Texto.Text)
-                If m.ButaoSim.Visible Then m.ButaoSim.PerformClick() Else m.Close()
+                If m.ButaoSim.Visible Then m.ButaoSim.PerformClick() Else m.Button1.PerformClick()
             ElseIf f.GetType().Name = "MessageBoxForm" Then
                 Mensagens.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
                 f.DialogResult = DialogResult.Yes
