@@ -16,6 +16,10 @@ Public Class AssistenteTests
         Nuvem.Executar("DELETE FROM Conexoes_clientes_tb_Conect WHERE Nome_banco_de_dados = '" & nome & "'")
         Nuvem.Executar("DELETE FROM Executa_backup WHERE cnpj_cliente = '" & nome & "'")
         Executar_no_banco("master", "DROP DATABASE [_" & nome & "]")
+        Executar_no_banco("Conec_sql", "DELETE FROM TB_CN WHERE CNPJ = @p0", nome)
+        For Each atalho In {"Allerel Sistemas GESTOR.lnk", "Cupom Fiscal.lnk"}
+            File.Delete("C:\Users\" & Environment.UserName & "\Desktop\" & atalho)
+        Next
     End Sub
 
     ''' <summary>Clica num Label como o usuário (Label não tem PerformClick).</summary>

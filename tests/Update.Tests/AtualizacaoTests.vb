@@ -8,6 +8,7 @@ Imports System.IO.Compression
 Public Class AtualizacaoTests
     Private Sub Modo_atualizacao()
         Limpar(Servidor, Principal)
+        Nuvem.Executar("UPDATE Seguranca_ftp SET Username = 'FTP_USERNAME', Password = 'FTP_PASSWORD'")
         File.WriteAllText(Servidor & "\Servidor_sql_server.txt", "PC01")
     End Sub
 

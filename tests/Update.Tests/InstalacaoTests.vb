@@ -3,9 +3,11 @@
 ''' o assistente FinalizarInstalacao.
 ''' </summary>
 Public Class InstalacaoTests
-    ''' <summary>Mostra frmMain sem SGV_Servidor, clica "Configurar" e espera o assistente abrir.</summary>
-    Private Function Configurar(Optional remoto As Boolean = False, Optional esperarAssistente As Boolean = True) As (Tela As Tela, Assistente As Boolean)
+    ''' <summary>Com a conta de FTP e a senha dadas na nuvem, mostra frmMain sem SGV_Servidor, clica "Configurar" e espera o assistente abrir.</summary>
+    Private Function Configurar(Optional remoto As Boolean = False, Optional esperarAssistente As Boolean = True, Optional senha As String = "FTP_PASSWORD") As (Tela As Tela, Assistente As Boolean)
+        Nuvem.Executar("UPDATE Seguranca_ftp SET Username = 'FTP_USERNAME', Password = '" & senha & "'")
         Limpar()
+        If Directory.Exists("C:\INSTALAR") Then Directory.Delete("C:\INSTALAR", True)
         Dim form As Update.frmMain = Nothing
         Dim clicou = False, assistente = False, cliqueTerminou = False
         ' Fecha só depois que o clique volta: fechar frmMain de dentro das caixas que o clique abre
@@ -47,9 +49,8 @@ Public Class InstalacaoTests
 
     <Fact>
     Public Sub Senha_de_FTP_errada_mostra_o_erro_e_nao_abre_o_assistente()
-        Nuvem.Executar("UPDATE Seguranca_ftp SET Password = 'errada'")
         Try
-            Dim visto = Configurar(esperarAssistente:=False)
+            Dim visto = Configurar(esperarAssistente:=False, senha:="errada")
             Assert.False(visto.Assistente)
             Assert.StartsWith("Erro ao tentar baixar", visto.Tela.Mensagens.First())
             Assert.False(File.Exists(Principal & "\@bd_conexoes.bak"))

@@ -61,10 +61,8 @@ Public Class ListaBackupsTests
 
     <Fact>
     Public Sub Restaura_com_2019_na_primeira_tentativa_e_pelos_nomes_logicos_do_backup()
-        Try
-            Consultar("master", "DROP DATABASE [_" & Cliente & "]")
-        Catch ex As SqlClient.SqlException
-        End Try
+        Executar_no_banco("master", "DROP DATABASE [_" & Cliente & "]")
+        File.Delete(Dados & "\copia_55666777000188_20240315_1230.gz")
         ' Nomes lógicos _<nome> e _<nome>_log: a primeira tentativa, sem ler o FILELISTONLY.
         Assert.Equal("INFORMAÇÕES BACKUP FILE||||", Restaurar(0).Rotulos)
         Assert.Equal("primeira", Consultar("_" & Cliente, "SELECT Copia FROM Origem"))
@@ -123,6 +121,7 @@ Public Class ListaBackupsTests
 
     <Fact>
     Public Sub Tentativas_nomes_arroba_banco_na_segunda_e_erro_so_depois_da_terceira()
+        Executar_no_banco("master", "DROP DATABASE [_" & Cliente & "]")
         Dim visto = ComFormulario(Function(f)
                                       f.CheckBox2.Checked = True ' usa o Restori.bak da pasta DATA
                                       f.RadioButton2.Checked = True

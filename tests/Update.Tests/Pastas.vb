@@ -23,19 +23,22 @@ End Module
 Public Module Servicos
     Public ReadOnly PastaFtp As String = If(Environment.GetEnvironmentVariable("FTP_DIR"), "/var/lib/update-standins/ftp")
 
-    ''' <summary>O primeiro valor de uma consulta ao banco, pela conta do Windows como o programa.</summary>
-    Public Function Consultar(banco As String, sql As String) As Object
+    ''' <summary>O primeiro valor de uma consulta ao banco, pela conta do Windows como o programa; valores vão como @p0, @p1...</summary>
+    Public Function Consultar(banco As String, sql As String, ParamArray valores As Object()) As Object
         Using conexao As New SqlClient.SqlConnection("Data Source=.\SqlExpress;Initial Catalog=" & banco & ";Integrated Security=True;Pooling=False"),
               comando As New SqlClient.SqlCommand(sql, conexao)
+            For i = 0 To valores.Length - 1
+                comando.Parameters.AddWithValue("@p" & i, valores(i))
+            Next
             conexao.Open()
             Return comando.ExecuteScalar()
         End Using
     End Function
 
     ''' <summary>Roda um comando no banco; um erro (DROP de um banco que não existe) é ignorado.</summary>
-    Public Sub Executar_no_banco(banco As String, sql As String)
+    Public Sub Executar_no_banco(banco As String, sql As String, ParamArray valores As Object())
         Try
-            Consultar(banco, sql)
+            Consultar(banco, sql, valores)
         Catch ex As SqlClient.SqlException
         End Try
     End Sub
