@@ -232,7 +232,7 @@ Sair:
         pagina.BringToFront()
     End Sub
 
-    Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
+    Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click, Button5.Click
         Mostrar_pagina(MetroPanel2)
     End Sub
 
@@ -242,10 +242,6 @@ Sair:
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         Mostrar_pagina(MetroPanel3)
-    End Sub
-
-    Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
-        Mostrar_pagina(MetroPanel2)
     End Sub
 
     Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click
