@@ -8,7 +8,7 @@ Imports System.IO.Compression
 Public Class AtualizacaoTests
     Private Sub Modo_atualizacao()
         Limpar(Servidor, Principal)
-        Nuvem.Executar("UPDATE Seguranca_ftp SET Username = 'FTP_USERNAME', Password = 'FTP_PASSWORD'")
+        Nuvem.Conta_ftp()
         File.WriteAllText(Servidor & "\Servidor_sql_server.txt", "PC01")
     End Sub
 
@@ -50,7 +50,7 @@ Public Class AtualizacaoTests
     <Fact>
     Public Sub Sem_usuario_de_FTP_na_nuvem_nada_e_baixado()
         Modo_atualizacao()
-        Nuvem.Executar("UPDATE Seguranca_ftp SET Username = ''")
+        Nuvem.Conta_ftp(usuario:="")
         Try
             Dim form As Update.frmMain = Nothing
             Dim antes = Nuvem.Registro().Length
@@ -63,7 +63,7 @@ Public Class AtualizacaoTests
             Assert.DoesNotContain("ARQUIVOS2021.zip", Nuvem.Registro().Substring(antes))
             Assert.False(File.Exists(Raiz & "\Atualizador\ARQUIVOS.Zip"))
         Finally
-            Nuvem.Executar("UPDATE Seguranca_ftp SET Username = 'FTP_USERNAME'")
+            Nuvem.Conta_ftp()
         End Try
     End Sub
 End Class

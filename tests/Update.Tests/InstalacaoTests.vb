@@ -5,7 +5,7 @@
 Public Class InstalacaoTests
     ''' <summary>Com a conta de FTP e a senha dadas na nuvem, mostra frmMain sem SGV_Servidor, clica "Configurar" e espera o assistente abrir.</summary>
     Private Function Configurar(Optional remoto As Boolean = False, Optional esperarAssistente As Boolean = True, Optional senha As String = "FTP_PASSWORD") As (Tela As Tela, Assistente As Boolean)
-        Nuvem.Executar("UPDATE Seguranca_ftp SET Username = 'FTP_USERNAME', Password = '" & senha & "'")
+        Nuvem.Conta_ftp(senha:=senha)
         Limpar()
         If Directory.Exists("C:\INSTALAR") Then Directory.Delete("C:\INSTALAR", True)
         Dim form As Update.frmMain = Nothing
@@ -56,7 +56,7 @@ Public Class InstalacaoTests
             Assert.False(File.Exists(Principal & "\@bd_conexoes.bak"))
             Assert.False(File.Exists(Principal & "\@banco.bak"))
         Finally
-            Nuvem.Executar("UPDATE Seguranca_ftp SET Password = 'FTP_PASSWORD'")
+            Nuvem.Conta_ftp()
         End Try
     End Sub
 End Class

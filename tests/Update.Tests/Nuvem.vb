@@ -8,6 +8,11 @@ Public Module Nuvem
         End Using
     End Function
 
+    ''' <summary>Põe na Seguranca_ftp a conta de FTP que o programa lê; por padrão a do stand-in de FTP.</summary>
+    Public Sub Conta_ftp(Optional usuario As String = "FTP_USERNAME", Optional senha As String = "FTP_PASSWORD")
+        Executar("UPDATE Seguranca_ftp SET Username = '" & usuario & "', Password = '" & senha & "'")
+    End Sub
+
     ''' <summary>O que o stand-in registrou dos pedidos, uma linha por pedido.</summary>
     Public Function Registro() As String
         Dim estado = If(Environment.GetEnvironmentVariable("STANDINS_DIR"), "/var/lib/update-standins")
