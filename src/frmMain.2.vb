@@ -226,7 +226,8 @@ Partial Public Class frmMain
                 Dim linhas() As String
                 Dim objReader As StreamReader = New StreamReader("C:\Allerel_Sistemas\SGV_Servidor\HostServer.txt") ' Caminho do arquivo texto
                 'Lendo todas as Linhas do arquivo
-                linhas = objReader.ReadToEnd.Split(Environment.NewLine)
+                linhas = objReader.ReadToEnd.Split({Environment.NewLine}, StringSplitOptions.None)
+                objReader.Close()
                 Linha = Linha.ToString.Trim
                 Linha = Linha.ToString.TrimEnd
                 Linha = Linha.ToString.TrimStart
@@ -274,7 +275,6 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub Button2_Click_2(sender As Object, e As EventArgs) Handles Button2.Click
-        INSTALAR.ShowDialog()
         Dim form = New INSTALAR
         form.InstalarServidor = True
         form.ShowDialog()
@@ -471,7 +471,7 @@ Partial Public Class frmMain
             ' Baixar o arquivo
             Try
                 downloader.DownloadFile(downloader.BaseAddress, dir & "/@banco.bak")
-                BackgroundWorker1.RunWorkerAsync()
+                If Not BackgroundWorker1.IsBusy Then BackgroundWorker1.RunWorkerAsync()
             Catch ex As Exception
                 MsgBox("Erro ao tentar baixar o xml " & ex.Message)
                 Return False
@@ -533,7 +533,7 @@ Partial Public Class frmMain
             ' Baixar o arquivo
             Try
                 downloader.DownloadFile(downloader.BaseAddress, dir & "/" & nome_do_backup)
-                BackgroundWorker1.RunWorkerAsync()
+                If Not BackgroundWorker1.IsBusy Then BackgroundWorker1.RunWorkerAsync()
             Catch ex As Exception
                 MsgBox("Erro ao tentar baixar o xml " & ex.Message)
                 Return False

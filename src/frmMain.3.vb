@@ -66,14 +66,14 @@ Partial Public Class frmMain
 
             Return True
         Catch ex As Exception
-            MsgBox("Não foi possível descompactar o arquivo" & vbCrLf & "Talvez o mesmo esteja corrompido" & vbCrLf & "Erro: " & ex.Message, MsgBoxStyle.MsgBoxRtlReading)
+            MsgBox("Não foi possível descompactar o arquivo" & vbCrLf & "Talvez o mesmo esteja corrompido" & vbCrLf & "Erro: " & ex.Message, MsgBoxStyle.Critical)
         End Try
     End Function
     Public Sub AtualizaDownload_atualizacao(sender As Object, e As TimerElapsedEventArgs)
         Try
             velocidadeDownload = BytesAtuais - BytesAnteriores
             tempoDecorrido = TimeSpan.FromTicks(DateTime.Now.Ticks - tempoInicio)
-            lbl_tempo_decorrido.Text = String.Format("{0:00}:{1:00}:{2:00}", tempoDecorrido.TotalHours, tempoDecorrido.Minutes, tempoDecorrido.Seconds)
+            lbl_tempo_decorrido.Text = String.Format("{0:00}:{1:00}:{2:00}", Math.Floor(tempoDecorrido.TotalHours), tempoDecorrido.Minutes, tempoDecorrido.Seconds)
             If velocidadeDownload < 1 Then
                 Me.lblVelocidade.Text = "Velocidade : < 1 KB/s"
                 Me.lblVelocidadeKBits.Text = "Velocidade : < 1 Kb/s"
@@ -90,7 +90,7 @@ Partial Public Class frmMain
             If velocidadeDownload >= 1 Then
                 tempoRestanteMedia = tempoDecorrido.TotalSeconds / BytesAtuais
                 tempoRestante = TimeSpan.FromSeconds(tempoRestanteMedia * (tamanhoDownload - BytesAtuais))
-                Me.MetroLabel9.Text = String.Format("{0:00}:{1:00}:{2:00}", tempoRestante.TotalHours, tempoRestante.Minutes, tempoRestante.Seconds)
+                Me.MetroLabel9.Text = String.Format("{0:00}:{1:00}:{2:00}", Math.Floor(tempoRestante.TotalHours), tempoRestante.Minutes, tempoRestante.Seconds)
             End If
             BytesAnteriores = BytesAtuais
         Catch ex As Exception
@@ -101,7 +101,7 @@ Partial Public Class frmMain
         Try
             velocidadeDownload = BytesAtuais - BytesAnteriores
             tempoDecorrido = TimeSpan.FromTicks(DateTime.Now.Ticks - tempoInicio)
-            lbl_tempo_decorrido.Text = String.Format("{0:00}:{1:00}:{2:00}", tempoDecorrido.TotalHours, tempoDecorrido.Minutes, tempoDecorrido.Seconds)
+            lbl_tempo_decorrido.Text = String.Format("{0:00}:{1:00}:{2:00}", Math.Floor(tempoDecorrido.TotalHours), tempoDecorrido.Minutes, tempoDecorrido.Seconds)
             If velocidadeDownload < 1 Then
                 Me.lblVelocidade.Text = "Velocidade : < 1 KB/s"
                 Me.lblVelocidadeKBits.Text = "Velocidade : < 1 Kb/s"
@@ -118,7 +118,7 @@ Partial Public Class frmMain
             If velocidadeDownload >= 1 Then
                 tempoRestanteMedia = tempoDecorrido.TotalSeconds / BytesAtuais
                 tempoRestante = TimeSpan.FromSeconds(tempoRestanteMedia * (tamanhoDownload - BytesAtuais))
-                Me.MetroLabel9.Text = String.Format("{0:00}:{1:00}:{2:00}", tempoRestante.TotalHours, tempoRestante.Minutes, tempoRestante.Seconds)
+                Me.MetroLabel9.Text = String.Format("{0:00}:{1:00}:{2:00}", Math.Floor(tempoRestante.TotalHours), tempoRestante.Minutes, tempoRestante.Seconds)
             End If
             BytesAnteriores = BytesAtuais
         Catch ex As Exception
@@ -137,7 +137,7 @@ Partial Public Class frmMain
         frmInstalar.DONWLOAD_AUTOMATICO = True
         frmInstalar.InstalarServidor = False
         frmInstalar.NOVA_INSTALACAO = True
-        frmInstalar.ShowDialog()
+        Invoke(Sub() frmInstalar.ShowDialog())
     End Sub
 
     Private Sub BackgroundWorker1_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
@@ -310,6 +310,7 @@ Partial Public Class frmMain
 
             ' Inicia a tarefa de download assíncrona
             webClient.DownloadFileAsync(New Uri(Arquivo), Destino)
+            Return True
 
 
         Catch ex As Exception
@@ -349,8 +350,9 @@ Partial Public Class frmMain
     ' Evento de finalização do download
     Private Sub WebClient_DownloadFileCompleted(sender As Object, e As System.ComponentModel.AsyncCompletedEventArgs)
         Try
+            If e.Error IsNot Nothing AndAlso Not e.Cancelled Then Throw e.Error
             ' Verifica se o download foi concluído com sucesso
-            If Download_Terminou Then
+            If Not e.Cancelled Then
 
                 ' Download concluído com sucesso, faça algo aqui
                 Dim frmInstalar As New INSTALAR

@@ -14,7 +14,8 @@ Public Class InstalacaoTests
         ' não encerra o Application.Run no Mono.
         Dim tela As New Tela With {
             .AoVer = Sub(f)
-                         If TypeOf f Is Update.FinalizarInstalacao Then assistente = True
+                         ' O assistente conta quando abre na thread da tela, como os outros formulários.
+                         If TypeOf f Is Update.FinalizarInstalacao Then assistente = Not f.InvokeRequired
                          If f Is form AndAlso Not clicou Then
                              clicou = True
                              If remoto Then form.MetroButton10.PerformClick()
@@ -34,6 +35,8 @@ Public Class InstalacaoTests
     Public Sub Configurar_baixa_os_backups_e_abre_o_assistente()
         Dim visto = Configurar()
         Assert.True(visto.Assistente, String.Join(" / ", visto.Tela.Mensagens))
+        ' Os dois backups baixados um depois do outro abrem INSTALAR uma só vez, sem erro.
+        Assert.Empty(visto.Tela.Mensagens)
         Assert.True(File.Exists(Principal & "\@bd_conexoes.bak"))
         Assert.True(File.Exists(Principal & "\@banco.bak"))
         For Each pasta In {Raiz & "\Atualizador", Servidor, "C:\INSTALAR"}

@@ -5,6 +5,8 @@
 ''' </summary>
 Public Class Tela
     Public ReadOnly Mensagens As New List(Of String)
+    ''' <summary>True quando os formulários só fecharam porque o tempo do teste acabou.</summary>
+    Public Esgotou As Boolean
     ''' <summary>Chamado a cada volta; True fecha os formulários abertos.</summary>
     Public Property Terminou As Func(Of Boolean) = Function() False
     ''' <summary>Chamado com cada formulário aberto que não é uma caixa de mensagem.</summary>
@@ -69,6 +71,7 @@ Public Class Tela
 
     Private Sub Responder(esgotado As Boolean)
         If encerrada Then Return
+        Esgotou = Esgotou OrElse esgotado
         For Each f In Application.OpenForms.Cast(Of Form).ToList()
             If TypeOf f Is Update.Mensgem Then
                 Dim m = DirectCast(f, Update.Mensgem)
@@ -82,10 +85,15 @@ Public Class Tela
             End If
         Next
         If esgotado OrElse Terminou.Invoke() Then
-            For Each f In Application.OpenForms.Cast(Of Form).Reverse().ToList()
-                ' O BackgroundWorker do programa abre formulários noutra thread.
-                If f.InvokeRequired Then f.BeginInvoke(New Action(AddressOf f.Close)) Else f.Close()
-            Next
+            ' Um por volta, o último aberto primeiro: os modais abertos uns dentro dos outros na mesma
+            ' thread só se fecham depois que o de dentro voltou. Um formulário de outra thread fecha pela dele.
+            Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault()
+            If f Is Nothing Then
+            ElseIf f.InvokeRequired Then
+                f.BeginInvoke(New Action(AddressOf f.Close))
+            Else
+                f.Close()
+            End If
         End If
         ' Fechar o formulário principal de dentro de um laço aninhado não encerra o Application.Run no Mono.
         If Application.OpenForms.Count > 0 Then
