@@ -329,7 +329,6 @@ Public Class frm_lista_backups
         Tr_restaurar_dados.IsBackground = True
         Tr_restaurar_dados.Start()
 
-        Button1.Enabled = True
     End Sub
 
     Private Sub Iniciar_restaura_do_sistema()
@@ -339,18 +338,15 @@ Public Class frm_lista_backups
             Legenda_operacao = "Iniciando restauração..."
             If Restaurando_banco_de_dados(Me.MetroGrid1.CurrentRow.Cells("Arquivo_backup").Value) = True Then
                 Legenda_operacao = "Restaurado com Sucesso!..."
-                Tr_restaurar_dados.Abort()
                 Operacao_concluida = True
                 Me.Close()
                 Return
             Else
-                Tr_restaurar_dados.Abort()
                 Dim m As New ErrorDialog("Erro ao baixar o banco de dados")
                 m.ShowMessageBox()
                 Return
             End If
         Else
-            Tr_restaurar_dados.Abort()
             Dim m As New ErrorDialog("Erro ao baixar o banco de dados")
             m.ShowMessageBox()
         End If
@@ -662,6 +658,7 @@ Public Class frm_lista_backups
 
         If Directory.Exists("C:\Program Files\Microsoft SQL Server\MSSQL15.SQLEXPRESS\MSSQL\DATA") Then Caminho_para_pasta_data = "C:\Program Files\Microsoft SQL Server\MSSQL15.SQLEXPRESS\MSSQL\DATA"
 
+        If ckb_Formar_para_2014_x86.Checked Then Caminho_para_pasta_data = "C:\Program Files\Microsoft SQL Server\MSSQL12.SQLEXPRESS\MSSQL\DATA"
         If Versao_banco_de_dados = "2022" Then Caminho_para_pasta_data = "C:\Program Files\Microsoft SQL Server\MSSQL16.SQLEXPRESS\MSSQL\DATA"
 
         Try
@@ -737,6 +734,7 @@ Public Class frm_lista_backups
 
     Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
         lbl_legenda_mostrar.Text = Legenda_operacao
+        Button1.Enabled = Not Tr_restaurar_dados.IsAlive
         lbl_logicalnamemdf.Text = lbl_logicalnamemdf_
         lbl_logicalnamelog.Text = lbl_logicalnamelog_
         Label10.Text = Label10_

@@ -39,24 +39,24 @@ Public Class ListaBackupsTests
         Assert.Equal(1, atual)
     End Sub
 
-    ''' <summary>Marca 2019, escolhe a linha e clica "Restaurar dados agora"; espera a legenda final e lê os rótulos.</summary>
-    Private Function Restaurar(linha As Integer) As (Tela As Tela, Rotulos As String)
-        Dim clicou = False, rotulos As String = Nothing
+    ''' <summary>Marca a versão (2019 ou 2014 forçado para x86), escolhe a linha e clica "Restaurar dados agora";
+    ''' espera o formulário se fechar sozinho ao terminar e lê os rótulos da última volta do Timer1.</summary>
+    Private Function Restaurar(linha As Integer, Optional x86 As Boolean = False) As (Tela As Tela, Rotulos As String)
+        Dim form As Update.frm_lista_backups = Nothing
         Dim tela = Abrir(Sub(f)
-                             If clicou Then Return
-                             clicou = True
-                             f.RadioButton2.Checked = True
+                             If form IsNot Nothing Then Return
+                             form = f
+                             If x86 Then f.RadioButton1.Checked = True Else f.RadioButton2.Checked = True
+                             f.ckb_Formar_para_2014_x86.Checked = x86
                              f.MetroGrid1.CurrentCell = f.MetroGrid1.Rows(linha).Cells(1)
                              f.Button1.PerformClick()
                          End Sub,
-                         Function(f)
-                             If f.lbl_legenda_mostrar.Text <> "Restaurado com Sucesso!..." Then Return False
-                             rotulos = String.Join("|", {f.Label7, f.lbl_logicalnamemdf, f.lbl_logicalnamelog, f.Label10, f.Label9}.Select(Function(l) l.Text))
-                             Return True
-                         End Function)
-        Assert.True(rotulos IsNot Nothing, String.Join(" / ", tela.Mensagens))
+                         Function(f) False)
+        Assert.True(form.Operacao_concluida1 AndAlso Not tela.Esgotou, String.Join(" / ", tela.Mensagens))
         Assert.Equal({"Você deseja mesmo restaurar agora  ?"}, tela.Mensagens)
-        Return (tela, rotulos)
+        GetType(Timer).GetMethod("OnTick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form.Timer1, {EventArgs.Empty})
+        Assert.Equal("Restaurado com Sucesso!...", form.lbl_legenda_mostrar.Text)
+        Return (tela, String.Join("|", {form.Label7, form.lbl_logicalnamemdf, form.lbl_logicalnamelog, form.Label10, form.Label9}.Select(Function(l) l.Text)))
     End Function
 
     <Fact>
@@ -72,6 +72,16 @@ Public Class ListaBackupsTests
         ' Outros nomes: os que RESTORE FILELISTONLY lê aparecem nos rótulos.
         Assert.Equal("INFORMAÇÕES BACKUP FILE|LojaAntiga_Dados|LojaAntiga_Log|" & Dados & "\LojaAntiga_Dados.mdf|" & Dados & "\LojaAntiga_Log.ldf", Restaurar(1).Rotulos)
         Assert.Equal("antiga", Consultar("_" & Cliente, "SELECT Copia FROM Origem"))
+    End Sub
+
+    <Fact>
+    Public Sub Forcar_2014_x86_baixa_e_descompacta_na_pasta_DATA_do_2014()
+        Const dados2014 = "C:\Program Files\Microsoft SQL Server\MSSQL12.SQLEXPRESS\MSSQL\DATA"
+        Executar_no_banco("master", "DROP DATABASE [_" & Cliente & "]")
+        File.Delete(dados2014 & "\copia_55666777000188_20240315_1230.gz")
+        Restaurar(0, x86:=True)
+        Assert.Equal("primeira", Consultar("_" & Cliente, "SELECT Copia FROM Origem"))
+        Assert.True(File.Exists(dados2014 & "\_" & Cliente & ".mdf"))
     End Sub
 
     <Fact>
