@@ -176,6 +176,7 @@ Partial Public Class FinalizarInstalacao
             objShortcut.Description = "Tootip do atalho"
             objShortcut.WorkingDirectory = "C:\Allerel_Sistemas\Allerel_SistemasGESTOR"
             objShortcut.Save()
+            Return True
         Catch ex As Exception
             Return False
         End Try
@@ -192,6 +193,7 @@ Partial Public Class FinalizarInstalacao
             objShortcut.Description = "Tootip do atalho"
             objShortcut.WorkingDirectory = "C:\Allerel_Sistemas\Allerel_SistemasGESTOR"
             objShortcut.Save()
+            Return True
         Catch ex As Exception
             Return False
         End Try
@@ -208,6 +210,7 @@ Partial Public Class FinalizarInstalacao
             objShortcut.Description = "Tootip do atalho"
             objShortcut.WorkingDirectory = "C:\Allerel_Sistemas\Allerel_SistemasGESTOR"
             objShortcut.Save()
+            Return True
         Catch ex As Exception
             Return False
         End Try

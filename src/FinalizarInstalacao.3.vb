@@ -221,7 +221,9 @@ RESTORE DATABASE [{0}] FROM  DISK = N'C:\Allerel_Sistemas\Allerel_SistemasGESTOR
         Try
             Dim Banco As String = "_" & txt_nome_do_banco_de_dados.Text
             Dim serv = ".\SqlExpress"
-            GetConnection_sqlserver(serv, Banco).Open()
+            Using conexao = GetConnection_sqlserver(serv, Banco)
+                conexao.Open()
+            End Using
             Return True
         Catch ex As Exception
 
@@ -277,6 +279,8 @@ ALTER DATABASE [" & Banco & "] SET MULTI_USER"
         Catch ex As Exception
             MsgBox("Erro ao tentar criar o banco de dados. Erro: " & ex.Message)
             Return False
+        Finally
+            Connection.Close()
         End Try
         Try
             Dim sql_fina As String = "USE master;  
@@ -298,6 +302,7 @@ ALTER DATABASE [" & Banco & "] SET MULTI_USER"
         End Try
 
         MsgBox("Banco de dados criado com sucesso!")
+        Return True
 
 
     End Function
@@ -326,17 +331,20 @@ ALTER DATABASE [" & Banco & "] SET MULTI_USER"
         Catch ex As Exception
             MsgBox("Erro ao tentar criar banco de dados. Tente o modo avançado " & ex.Message)
             Return False
+        Finally
+            Connection.Close()
         End Try
         Try
             Dim sql_fina As String = "USE master;  
-            ALTER DATABASE @banco SET SINGLE_USER WITH ROLLBACK IMMEDIATE
-            ALTER DATABASE @banco MODIFY NAME = " & txt_nome_do_banco_de_dados & " ;
+            ALTER DATABASE _" & txt_nome_do_banco_de_dados & " SET SINGLE_USER WITH ROLLBACK IMMEDIATE
+            ALTER DATABASE _" & txt_nome_do_banco_de_dados & " MODIFY NAME = _" & txt_nome_do_banco_de_dados & " ;
             ALTER DATABASE _" & txt_nome_do_banco_de_dados & " SET MULTI_USER"
 
             Dim Connection2 As SqlConnection = GetConnection_master()
             Dim comando2 As New SqlCommand(sql_fina, Connection2)
             Connection2.Open()
             comando2.ExecuteNonQuery()
+            Connection2.Close()
         Catch ex As Exception
 
         End Try
@@ -440,6 +448,7 @@ LOG ON
         Catch ex As Exception
             Dim mencagem As New ErrorDialog("Erro ao criar banco de dados para conexão: " & ex.Message)
             mencagem.ShowMessageBox()
+        Finally
             Connection.Close()
         End Try
 
@@ -462,11 +471,12 @@ SET ANSI_PADDING OFF"
             Command_criar_tabela.CommandType = CommandType.Text
             Command_criar_tabela.Connection = ConnectionClo
             Command_criar_tabela.ExecuteNonQuery()
+            ConnectionClo.Close()
             Return True
         Catch ex As Exception
             Dim mencagem As New ErrorDialog("Erro ao criar banco de dados para conexão: " & ex.Message)
             mencagem.ShowMessageBox()
-            Return True
+            Return False
         End Try
 
 
@@ -498,7 +508,9 @@ SET ANSI_PADDING OFF"
 
     Private Function Testar_conexa_conecct() As Boolean
         Try
-            GetConnection_Conect_sql().Open()
+            Using conexao = GetConnection_Conect_sql()
+                conexao.Open()
+            End Using
             Return True
         Catch ex As Exception
 
@@ -581,6 +593,7 @@ LOG ON
         Try
             Command.ExecuteNonQuery()
         Catch ex As Exception
+        Finally
             Connection1.Close()
         End Try
 
@@ -608,6 +621,7 @@ SET ANSI_PADDING OFF"
             Command_criar_tabela.CommandType = CommandType.Text
             Command_criar_tabela.Connection = ConnectionClo
             Command_criar_tabela.ExecuteNonQuery()
+            ConnectionClo.Close()
         Catch ex As Exception
 
         End Try
@@ -664,7 +678,9 @@ SET ANSI_PADDING OFF"
             Command_criar_tabela.ExecuteNonQuery()
             Connection_Cloudplatform.Close()
         Catch ex As Exception
-
+            Dim mencagem As New ErrorDialog("Erro ao criar a configuração cloud plataforma: " & ex.Message)
+            mencagem.ShowMessageBox()
+            Return
         End Try
 
 

@@ -273,8 +273,8 @@ Partial Public Class FinalizarInstalacao
             rule.Description = description
             rule.ApplicationName = applicationPath
             rule.Protocol = 256 ' 256 representa "Todos os protocolos"
-            rule.Direction = NET_FW_RULE_DIRECTION_.NET_FW_RULE_DIR_IN
-            rule.Action = NET_FW_ACTION_.NET_FW_ACTION_ALLOW
+            rule.Direction = direction
+            rule.Action = action
             rule.Enabled = True
 
             ' Adicionar a regra ao firewall
@@ -282,6 +282,8 @@ Partial Public Class FinalizarInstalacao
 
             Return True
         Catch ex As Exception
+            Dim bll As ErrorDialog = New ErrorDialog("Erro ao criar a regra de firewall" & vbNewLine & "Erro: " & ex.Message)
+            bll.ShowMessageBox()
         End Try
 
     End Function
@@ -323,7 +325,8 @@ Partial Public Class FinalizarInstalacao
             Return True
 
         Catch ex As Exception
-
+            Dim bll As ErrorDialog = New ErrorDialog("Erro ao criar a regra de firewall" & vbNewLine & "Erro: " & ex.Message)
+            bll.ShowMessageBox()
         End Try
     End Function
 
@@ -493,7 +496,7 @@ Partial Public Class FinalizarInstalacao
 
         If computerEntry IsNot Nothing Then
             ' Alterar o nome do computador
-            computerEntry.Rename(novo_nome_para_servidor)
+            computerEntry.Rename("CN=" & novo_nome_para_servidor)
             computerEntry.CommitChanges()
             Return True
         End If
@@ -517,6 +520,7 @@ Partial Public Class FinalizarInstalacao
             lbl_legenda_mostrar.Text = "Servidor ainda não configurado(!), Configure o Servidor Antes"
             Refresh()
             Dim bll As New ErrorDialog("Servidor não Configurado!")
+            bll.ShowMessageBox()
             Return False
 
         ElseIf dt_dados_de_conexao.Rows.Count > 0 Then
@@ -549,6 +553,7 @@ Partial Public Class FinalizarInstalacao
                     lbl_legenda_mostrar.Text = "Falha na comunicação entre Terminal e Servidor. Verifique [Sqlserver Browser, Firewal, compar. Rede]"
                     Refresh()
                     Dim bll As ErrorDialog = New ErrorDialog("FALHA NA COMUNICAÇÃO. " & vbNewLine & vbNewLine & "Verifique [Sqlserver Browser, Firewal, Coompartilhamento de Rede]" & vbNewLine & vbNewLine)
+                    bll.ShowMessageBox()
 
 
                 End If
@@ -558,6 +563,7 @@ Partial Public Class FinalizarInstalacao
                 lbl_legenda_mostrar.Text = "Falha na comunicação entre Terminal e Servidor. Verifique [Sqlserver Browser, Firewal, compar. Rede]"
                 Refresh()
                 Dim bll As ErrorDialog = New ErrorDialog("FALHA NA COMUNICAÇÃO. " & vbNewLine & vbNewLine & "Verifique [Sqlserver Browser, Firewal, Coompartilhamento de Rede]" & vbNewLine & vbNewLine)
+                bll.ShowMessageBox()
                 lbl_legenda_mostrar.Text = "Falha na comunicação entre Terminal e Servidor. Verifique [Sqlserver Browser, Firewal, compar. Rede]"
                 Refresh()
             End If
@@ -570,12 +576,12 @@ Partial Public Class FinalizarInstalacao
 
         Try
             cn.Open()
+            cn.Close()
             Return True
 
         Catch ex As Exception
             Dim bll As ErrorDialog = New ErrorDialog("Erro ao conectar com a Instância" & vbNewLine & "Erro: " & ex.Message)
             bll.ShowMessageBox()
-            Finalize()
             cn.Close()
 
         End Try
@@ -649,7 +655,7 @@ Partial Public Class FinalizarInstalacao
 
             ' Escrever a consulta na requisição.
             Using streamWriter As New StreamWriter(request.GetRequestStream())
-                streamWriter.Write("SELECT * FROM Executa_backup" & " WHERE cnpj_cliente='" & txt_nome_do_banco_de_dados.Text & "' and CHAVE_DE_RESTAURACAO = '" & txt_nome_do_banco_de_dados.Text & "'")
+                streamWriter.Write("SELECT * FROM Executa_backup" & " WHERE cnpj_cliente='" & Escapar_aspas(txt_nome_do_banco_de_dados.Text) & "' and CHAVE_DE_RESTAURACAO = '" & Escapar_aspas(txt_nome_do_banco_de_dados.Text) & "'")
 
             End Using
 

@@ -644,6 +644,8 @@ Sair:
                 Return True
             End If
         Catch ex As Exception
+            Dim exc_err_vpn As New ErrorDialog("Erro ao solicitar acesso vpn (!) " & ex.Message)
+            exc_err_vpn.ShowMessageBox()
         End Try
 Sair:
     End Function
