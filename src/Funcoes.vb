@@ -80,7 +80,10 @@ Module Funcoes
     Public Function MatarProcessos(processo As String) As Boolean
         Try
             For Each p As Process In Process.GetProcessesByName(processo)
-                p.Kill()
+                Try
+                    p.Kill()
+                Catch ex As Exception
+                End Try
             Next
             Return True
         Catch ex As Exception
@@ -101,6 +104,7 @@ Module Funcoes
             uriOrigem = New Uri(UrlOrigem)
             arquivoDestino = DestingoDonwload
             downloading.DownloadFileAsync(uriOrigem, arquivoDestino)
+            Return True
         Catch ex As Exception
             MsgBox("Erro ao Baixar Arquivos. Erro: " & ex.Message)
         End Try
@@ -112,6 +116,7 @@ Module Funcoes
             uriOrigem = New Uri(UrlOrigem)
             arquivoDestino = DestingoDonwload
             downloading_2.DownloadFileAsync(uriOrigem, arquivoDestino)
+            Return True
         Catch ex As Exception
             MsgBox("Erro ao Baixar Arquivos. Erro: " & ex.Message)
         End Try
@@ -227,6 +232,7 @@ Module Funcoes
             Dim process1 As New Process
             process1.StartInfo = start
             process1.Start()
+            Return True
         Catch ex As Exception
             MsgBox("Não foi possivel Atualziar o Sistema. Reinicie o Computador e Reabra o Sistema para que Atualização possa Continuar!. Erro: " & ex.Message)
 

@@ -566,22 +566,22 @@ System.IO.Stream), CompressionMode.Decompress, True)
                 Dim arquivoOrigem As String = "C:\Allerel_Sistemas\Atualizador\Update.exe.gz"
 
                 If Descompar_arquiso_gz(arquivoOrigem, arquivotextoGz) = False Then
-
+                    MsgBox("Erro ao descompactar os Arquivos " & arquivoOrigem, MsgBoxStyle.OkOnly)
                 End If
 
                 Dim arquivotextoGz2 As String = "C:\Allerel_Sistemas\Allerel_SistemasGESTOR\" & Strings.Replace(Strings.Replace("Update.exe.config.gz", ".gz", ""), ".exe.config", "") & ".exe.config"
-                Dim arquivoOrigem2 As String = "C:\Allerel_Sistemas\UPDATE\Update.exe.config.gz"
+                Dim arquivoOrigem2 As String = "C:\Allerel_Sistemas\Atualizador\Update.exe.config.gz"
 
                 If Descompar_arquiso_gz(arquivoOrigem2, arquivotextoGz2) = False Then
-
+                    MsgBox("Erro ao descompactar os Arquivos " & arquivoOrigem2, MsgBoxStyle.OkOnly)
                 End If
 
 
                 Dim arquivotextoGz3 As String = "C:\Allerel_Sistemas\Allerel_SistemasGESTOR\" & Strings.Replace(Strings.Replace("Update.xml.gz", ".gz", ""), ".xml", "") & ".xml"
-                Dim arquivoOrigem3 As String = "C:\Allerel_Sistemas\UPDATE\Update.xml.gz"
+                Dim arquivoOrigem3 As String = "C:\Allerel_Sistemas\Atualizador\Update.xml.gz"
 
                 If Descompar_arquiso_gz(arquivoOrigem3, arquivotextoGz3) = False Then
-
+                    MsgBox("Erro ao descompactar os Arquivos " & arquivoOrigem3, MsgBoxStyle.OkOnly)
                 End If
             End If
             Thread.Sleep(1000)
@@ -792,6 +792,7 @@ FileIO.UIOption.AllDialogs, FileIO.RecycleOption.SendToRecycleBin)
                         novaPermissao.SetAccessRuleProtection(True, False)
                         novaPermissao.AddAccessRule(New Security.AccessControl.FileSystemAccessRule(Environment.UserDomainName & "\" & Environment.UserName, Security.AccessControl.FileSystemRights.FullControl, Security.AccessControl.AccessControlType.Allow))
                         IO.File.SetAccessControl(arquivo, novaPermissao)
+                        IO.File.SetAttributes(arquivo, IO.FileAttributes.Normal)
                         IO.File.Delete(arquivo)
                     End Try
                 Next
@@ -935,7 +936,7 @@ FileIO.UIOption.AllDialogs, FileIO.RecycleOption.SendToRecycleBin)
                             Dim arquivoOrigem As String = "C:\Allerel_Sistemas\UPDATE\" & Me.DataGridView1.Rows(linha).Cells(0).Value
 
                             If Descompar_arquiso_gz(arquivoOrigem, arquivotextoGz) = False Then
-
+                                MsgBox("Erro ao descompactar os Arquivos " & arquivoOrigem, MsgBoxStyle.OkOnly)
                             End If
 
                         End If
@@ -950,7 +951,7 @@ FileIO.UIOption.AllDialogs, FileIO.RecycleOption.SendToRecycleBin)
                         Dim arquivoOrigem As String = "C:\Allerel_Sistemas\UPDATE\" & Me.DataGridView1.Rows(linha).Cells(0).Value
 
                         If Descompar_arquiso_gz(arquivoOrigem, arquivotextoGz) = False Then
-
+                            MsgBox("Erro ao descompactar os Arquivos " & arquivoOrigem, MsgBoxStyle.OkOnly)
                         End If
 
                     End If
@@ -962,7 +963,7 @@ FileIO.UIOption.AllDialogs, FileIO.RecycleOption.SendToRecycleBin)
                         Dim arquivoOrigem As String = "C:\Allerel_Sistemas\UPDATE\" & Me.DataGridView1.Rows(linha).Cells(0).Value
 
                         If Descompar_arquiso_gz(arquivoOrigem, arquivotextoGz) = False Then
-
+                            MsgBox("Erro ao descompactar os Arquivos " & arquivoOrigem, MsgBoxStyle.OkOnly)
                         End If
 
                     End If
@@ -975,7 +976,7 @@ FileIO.UIOption.AllDialogs, FileIO.RecycleOption.SendToRecycleBin)
                         Dim arquivoOrigem As String = "C:\Allerel_Sistemas\UPDATE\" & Me.DataGridView1.Rows(linha).Cells(0).Value
 
                         If Descompar_arquiso_gz(arquivoOrigem, arquivotextoGz) = False Then
-
+                            MsgBox("Erro ao descompactar os Arquivos " & arquivoOrigem, MsgBoxStyle.OkOnly)
                         End If
 
                     End If
@@ -988,7 +989,7 @@ FileIO.UIOption.AllDialogs, FileIO.RecycleOption.SendToRecycleBin)
                         Dim arquivoOrigem As String = "C:\Allerel_Sistemas\UPDATE\" & Me.DataGridView1.Rows(linha).Cells(0).Value
 
                         If Descompar_arquiso_gz(arquivoOrigem, arquivotextoGz) = False Then
-
+                            MsgBox("Erro ao descompactar os Arquivos " & arquivoOrigem, MsgBoxStyle.OkOnly)
                         End If
 
                     End If
@@ -1010,7 +1011,7 @@ FileIO.UIOption.AllDialogs, FileIO.RecycleOption.SendToRecycleBin)
                         Dim arquivoOrigem As String = "C:\Allerel_Sistemas\UPDATE\" & Me.DataGridView1.Rows(linha).Cells(0).Value
 
                         If Descompar_arquiso_gz(arquivoOrigem, arquivotextoGz) = False Then
-
+                            MsgBox("Erro ao descompactar os Arquivos " & arquivoOrigem, MsgBoxStyle.OkOnly)
                         End If
 
                     End If
@@ -1022,7 +1023,7 @@ FileIO.UIOption.AllDialogs, FileIO.RecycleOption.SendToRecycleBin)
                         Dim arquivoOrigem As String = "C:\Allerel_Sistemas\UPDATE\" & Me.DataGridView1.Rows(linha).Cells(0).Value
 
                         If Descompar_arquiso_gz(arquivoOrigem, arquivotextoGz) = False Then
-
+                            MsgBox("Erro ao descompactar os Arquivos " & arquivoOrigem, MsgBoxStyle.OkOnly)
                         End If
 
                     End If
@@ -1043,7 +1044,7 @@ FileIO.UIOption.AllDialogs, FileIO.RecycleOption.SendToRecycleBin)
                         Dim arquivoOrigem As String = "C:\Allerel_Sistemas\UPDATE\" & Me.DataGridView1.Rows(linha).Cells(0).Value
 
                         If Descompar_arquiso_gz(arquivoOrigem, arquivotextoGz) = False Then
-
+                            MsgBox("Erro ao descompactar os Arquivos " & arquivoOrigem, MsgBoxStyle.OkOnly)
                         End If
                     End If
 
@@ -1054,7 +1055,7 @@ FileIO.UIOption.AllDialogs, FileIO.RecycleOption.SendToRecycleBin)
                         Dim arquivoOrigem As String = "C:\Allerel_Sistemas\UPDATE\" & Me.DataGridView1.Rows(linha).Cells(0).Value
 
                         If Descompar_arquiso_gz(arquivoOrigem, arquivotextoGz) = False Then
-
+                            MsgBox("Erro ao descompactar os Arquivos " & arquivoOrigem, MsgBoxStyle.OkOnly)
                         End If
 
                     End If
@@ -1066,7 +1067,7 @@ FileIO.UIOption.AllDialogs, FileIO.RecycleOption.SendToRecycleBin)
                         Dim arquivoOrigem As String = "C:\Allerel_Sistemas\UPDATE\" & Me.DataGridView1.Rows(linha).Cells(0).Value
 
                         If Descompar_arquiso_gz(arquivoOrigem, arquivotextoGz) = False Then
-
+                            MsgBox("Erro ao descompactar os Arquivos " & arquivoOrigem, MsgBoxStyle.OkOnly)
                         End If
 
                     End If

@@ -12,6 +12,7 @@ Module Thred_Operacao
                 If Application.OpenForms.OfType(Of AguardeTherd).Count <= 0 Then
                     Dim t_espera As New AguardeTherd
                     t_espera.ShowDialog()
+                    t_espera.Dispose()
 
                     System.Threading.Thread.Sleep(1000)
                 End If
