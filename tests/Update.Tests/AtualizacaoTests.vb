@@ -66,6 +66,36 @@ Public Class AtualizacaoTests
             Nuvem.Conta_ftp()
         End Try
     End Sub
+
+    <Fact>
+    Public Sub Arquivo_que_nao_descompacta_e_avisado_e_os_outros_seguem()
+        Modo_atualizacao()
+        ' O pacote já baixado, com um .exe.gz corrompido ao lado dos programas que a atualização inicia.
+        Dim suite = File.ReadAllBytes(AppDomain.CurrentDomain.BaseDirectory & "/../../../../../stubs/SuitePrograma/bin/Release/net48/SuitePrograma.exe")
+        Directory.CreateDirectory(Raiz & "\Atualizador")
+        Dim comprimido As New MemoryStream
+        Using gz As New GZipStream(comprimido, CompressionMode.Compress)
+            gz.Write(suite, 0, suite.Length)
+        End Using
+        Using zip As New Ionic.Zip.ZipFile
+            zip.AddEntry("Allerel_SistemasGESTOR.exe.gz", comprimido.ToArray())
+            zip.AddEntry("UpdateBanco.exe.gz", comprimido.ToArray())
+            zip.AddEntry("Quebrado.exe.gz", "isto não é gzip")
+            zip.Save(Raiz & "\Atualizador\ARQUIVOS.Zip")
+        End Using
+        Dim tela As New Tela
+        tela.Rodar(Sub()
+                       Dim instalar As New Update.INSTALAR With {.DONWLOAD_AUTOMATICO = True}
+                       ' Ao iniciar o programa, INSTALAR chama Application.Exit, que aqui descarta o formulário aberto.
+                       Try
+                           instalar.ShowDialog()
+                       Catch ex As ObjectDisposedException
+                       End Try
+                   End Sub, 60)
+        Assert.Equal({"Erro ao descompactar os Arquivos C:\Allerel_Sistemas\UPDATE\Quebrado.exe.gz"}, tela.Mensagens)
+        Assert.True(File.Exists(Principal & "\UpdateBanco.exe"))
+        Assert.True(File.Exists(Principal & "\Allerel_SistemasGESTOR.exe"))
+    End Sub
 End Class
 
 ''' <summary>As regras em que INSTALAR.Executa se apoia.</summary>
