@@ -42,7 +42,7 @@ Public Class ListaBackupsTests
     ''' <summary>Marca a versão (2019 ou 2014 forçado para x86), escolhe a linha e clica "Restaurar dados agora";
     ''' espera o formulário se fechar sozinho ao terminar e lê os rótulos da última volta do Timer1.</summary>
     Private Function Restaurar(linha As Integer, Optional x86 As Boolean = False) As (Tela As Tela, Rotulos As String)
-        Dim form As Update.frm_lista_backups = Nothing
+        Dim form As Update.frm_lista_backups = Nothing, liberadoDurante = True
         Dim tela = Abrir(Sub(f)
                              If form IsNot Nothing Then Return
                              form = f
@@ -50,10 +50,13 @@ Public Class ListaBackupsTests
                              f.ckb_Formar_para_2014_x86.Checked = x86
                              f.MetroGrid1.CurrentCell = f.MetroGrid1.Rows(linha).Cells(1)
                              f.Button1.PerformClick()
+                             liberadoDurante = f.Button1.Enabled
                          End Sub,
                          Function(f) False)
         Assert.True(form.Operacao_concluida1 AndAlso Not tela.Esgotou, String.Join(" / ", tela.Mensagens))
         Assert.Equal({"Você deseja mesmo restaurar agora  ?"}, tela.Mensagens)
+        ' Enquanto a restauração roda, o botão não começa outra.
+        Assert.False(liberadoDurante)
         GetType(Timer).GetMethod("OnTick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form.Timer1, {EventArgs.Empty})
         Assert.Equal("Restaurado com Sucesso!...", form.lbl_legenda_mostrar.Text)
         Return (tela, String.Join("|", {form.Label7, form.lbl_logicalnamemdf, form.lbl_logicalnamelog, form.Label10, form.Label9}.Select(Function(l) l.Text)))
