@@ -472,6 +472,7 @@ Partial Public Class frmMain
             Try
                 downloader.DownloadFile(downloader.BaseAddress, dir & "/@banco.bak")
                 If Not BackgroundWorker1.IsBusy Then BackgroundWorker1.RunWorkerAsync()
+                Return True
             Catch ex As Exception
                 MsgBox("Erro ao tentar baixar o xml " & ex.Message)
                 Return False
@@ -534,6 +535,7 @@ Partial Public Class frmMain
             Try
                 downloader.DownloadFile(downloader.BaseAddress, dir & "/" & nome_do_backup)
                 If Not BackgroundWorker1.IsBusy Then BackgroundWorker1.RunWorkerAsync()
+                Return True
             Catch ex As Exception
                 MsgBox("Erro ao tentar baixar o xml " & ex.Message)
                 Return False

@@ -83,18 +83,18 @@ Public Class AtualizacaoTests
             zip.AddEntry("Quebrado.exe.gz", "isto não é gzip")
             zip.Save(Raiz & "\Atualizador\ARQUIVOS.Zip")
         End Using
-        Dim tela As New Tela
+        Dim tela As New Tela With {.Terminou = Function() File.Exists(Principal & "\started.log")}
         tela.Rodar(Sub()
                        Dim instalar As New Update.INSTALAR With {.DONWLOAD_AUTOMATICO = True}
-                       ' Ao iniciar o programa, INSTALAR chama Application.Exit, que aqui descarta o formulário aberto.
-                       Try
-                           instalar.ShowDialog()
-                       Catch ex As ObjectDisposedException
-                       End Try
+                       ' O Application.Exit com que INSTALAR termina encerraria a thread de tela dos testes: aqui o
+                       ' fechamento que ele pede é recusado e o teste fecha INSTALAR depois que o programa iniciou.
+                       AddHandler instalar.FormClosing, Sub(s, e) e.Cancel = e.CloseReason = CloseReason.ApplicationExitCall
+                       instalar.ShowDialog()
                    End Sub, 60)
         Assert.Equal({"Erro ao descompactar os Arquivos C:\Allerel_Sistemas\UPDATE\Quebrado.exe.gz"}, tela.Mensagens)
         Assert.True(File.Exists(Principal & "\UpdateBanco.exe"))
         Assert.True(File.Exists(Principal & "\Allerel_SistemasGESTOR.exe"))
+        Assert.False(tela.Esgotou)
     End Sub
 End Class
 
