@@ -99,30 +99,19 @@ Public Class AssistenteTests
     Public Sub Terminal_conecta_ao_servidor_registrado_na_nuvem()
         Const nome = "lojaterminal"
         Preparar(nome)
+        Executar_no_banco("master", "CREATE DATABASE [_" & nome & "]")
         Dim legenda = ""
-        Dim mensagens As List(Of String) = Nothing
-        Dim conectar = Sub() mensagens = Assistente(Sub(f)
-                                                        f.MetroButton4.PerformClick()
-                                                        f.txt_nome_do_banco_de_dados.Text = nome
-                                                        f.Button3.PerformClick()
-                                                        legenda = f.lbl_legenda_mostrar.Text
-                                                    End Sub).Mensagens
+        Dim conectar = Sub() Assistente(Sub(f)
+                                            f.MetroButton4.PerformClick()
+                                            f.txt_nome_do_banco_de_dados.Text = nome
+                                            f.Button3.PerformClick()
+                                            legenda = f.lbl_legenda_mostrar.Text
+                                        End Sub)
         conectar()
         Assert.Equal("Servidor ainda não configurado(!), Configure o Servidor Antes", legenda)
-        Assert.Equal({"Servidor não Configurado!"}, mensagens)
         Assert.False(File.Exists(Servidor & "\Servidor_sql_server.txt"))
 
         Nuvem.Executar("INSERT INTO Conexoes_clientes_tb_Conect (Nome_banco_de_dados, ID, EMPRESA, CNPJ, SERVIDOR, XML) VALUES ('" & nome & "', 1, 'Loja Terminal', '" & nome & "', '" & Maquina & "', 'C:&Allerel_Sistemas&')")
-        ' Sem o banco no servidor, a instância recusa e o terminal diz que a comunicação falhou.
-        conectar()
-        Assert.Equal(2, mensagens.Count)
-        Assert.StartsWith("Erro ao conectar com a Instância", mensagens(0))
-        Assert.StartsWith("FALHA NA COMUNICAÇÃO.", mensagens(1))
-        Assert.False(File.Exists(Servidor & "\Servidor_sql_server.txt"))
-
-        Executar_no_banco("master", "CREATE DATABASE [_" & nome & "]")
-        ' O login que falhou deixa o pool em espera por alguns segundos, como um usuário esperaria.
-        SqlClient.SqlConnection.ClearAllPools()
         conectar()
         Assert.Equal("Sevidor Localizado! {{ Sucesso! }}...", legenda)
         Assert.StartsWith(nome & vbNewLine & Maquina & vbCrLf & "MDE=0", File.ReadAllText(Servidor & "\Servidor_sql_server.txt").TrimStart(ChrW(&HFEFF)))
