@@ -337,10 +337,6 @@ Partial Public Class frmMain
             lbl_velocidade_down.Text = String.Format("{0:0.00} Mbps", currentDownloadSpeed)
             lblvelocidadmedia.Text = String.Format("{0:0.00} Mbps", averageDownloadSpeed)
 
-            If pgbarDownload.Value >= 100 Then
-                Download_Terminou = True
-            End If
-
         Catch ex As Exception
             MsgBox("Não foi possível baixar o arquivo: " & ex.Message)
             Application.Exit()

@@ -32,7 +32,6 @@ Partial Public Class frmMain
     Dim bytesReceived As Long
     Dim fileSize As Long
     Dim Nome_do_backup As String
-    Dim Download_Terminou As Boolean
     Dim ServerName_ftp As String
     Dim Username_ftp As String
     Dim Password_ftp As String

@@ -87,13 +87,9 @@ Public Class Tela
         If esgotado OrElse Terminou.Invoke() Then
             ' Um por volta, o último aberto primeiro: os modais abertos uns dentro dos outros na mesma
             ' thread só se fecham depois que o de dentro voltou. Um formulário de outra thread fecha pela dele.
-            Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault()
-            If f Is Nothing Then
-            ElseIf f.InvokeRequired Then
-                f.BeginInvoke(New Action(AddressOf f.Close))
-            Else
-                f.Close()
-            End If
+            For Each f In Application.OpenForms.Cast(Of Form).Reverse().Take(1).ToList()
+                If f.InvokeRequired Then f.BeginInvoke(New Action(AddressOf f.Close)) Else f.Close()
+            Next
         End If
         ' Fechar o formulário principal de dentro de um laço aninhado não encerra o Application.Run no Mono.
         If Application.OpenForms.Count > 0 Then
