@@ -1,5 +1,5 @@
 ' Stand-in for the COM type library NetFwTypeLib (Windows Firewall): the interfaces and enum members
-' FinalizarInstalacao.4.vb uses. Nothing here implements a firewall: the code gets its objects from
+' FinalizarInstalacao.Rede.vb uses. Nothing here implements a firewall: the code gets its objects from
 ' COM activation of HNetCfg.FwPolicy2 / HNetCfg.FWRule, which only Windows provides.
 Namespace NetFwTypeLib
 
