@@ -120,7 +120,7 @@ Partial Public Class FinalizarInstalacao
     ''' </summary>
     Public Function Zerar() As Boolean
         Try
-            Dim conexao As SqlConnection = Testar_conexao_sql_server("Conec_sql")
+            Dim conexao As SqlConnection = GetConnection_sa("Conec_sql")
 
             conexao.Open()
             Dim comando As SqlCommand = New SqlCommand()

@@ -81,10 +81,9 @@ Partial Public Class FinalizarInstalacao
     End Sub
 
     ''' <summary>
-    ''' This only builds the connection. Nothing is opened here, so server and login errors surface
-    ''' at the caller's Open.
+    ''' Nothing is opened here, so server and login errors surface at the caller's Open.
     ''' </summary>
-    Public Function Testar_conexao_sql_server(ByVal banco_de_dados As String) As SqlClient.SqlConnection
+    Public Function GetConnection_sa(ByVal banco_de_dados As String) As SqlClient.SqlConnection
         Try
             Dim connectionstring As String
             connectionstring = "Server=.\SQLEXPRESS;Database=" & banco_de_dados & ";User Id=SA;Password=<sa-password>;"

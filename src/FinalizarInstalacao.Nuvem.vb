@@ -46,9 +46,9 @@ Partial Public Class FinalizarInstalacao
                     Using streamReader = New StreamReader(response.GetResponseStream())
                         Dim result As String = streamReader.ReadToEnd()
                         If Not String.IsNullOrEmpty(result) AndAlso result.Length > 2 Then
-                            Dim nomesArquivos As List(Of Object) = JsonConvert.DeserializeObject(Of List(Of Object))(result)
-                            For Each nomeArquivo In nomesArquivos
-                                dt_Conexao.Rows.Add(nomeArquivo("Nome_banco_de_dados"), nomeArquivo("ID"), nomeArquivo("EMPRESA"), nomeArquivo("CNPJ"), nomeArquivo("SERVIDOR"), nomeArquivo("XML"))
+                            Dim registros As List(Of Object) = JsonConvert.DeserializeObject(Of List(Of Object))(result)
+                            For Each registro In registros
+                                dt_Conexao.Rows.Add(registro("Nome_banco_de_dados"), registro("ID"), registro("EMPRESA"), registro("CNPJ"), registro("SERVIDOR"), registro("XML"))
                             Next
                             Return dt_Conexao
                         End If
@@ -112,14 +112,14 @@ Partial Public Class FinalizarInstalacao
             lbl_legenda_mostrar.Text = "Analizando dados na Nuvem...."
             lbl_legenda_mostrar.Refresh()
             If Se_ja_existe_backup() Then
-                Dim dt_cti As New DataTable
-                dt_cti = Carregar_dados_conexao_concect()
-                If dt_cti Is Nothing Then
+                Dim dt_dados_de_conexao As New DataTable
+                dt_dados_de_conexao = Carregar_dados_conexao_concect()
+                If dt_dados_de_conexao Is Nothing Then
                     'temos que gerar o ID novo e cadastrar como servidor
 
                     Dim servidor As String = Dns.GetHostName
                     Dim conn_sql As SqlClient.SqlConnection
-                    conn_sql = Testar_conexao_sql_server("Conec_sql")
+                    conn_sql = GetConnection_sa("Conec_sql")
                     Dim result As Integer = 0
                     Try
                         conn_sql.Open()
@@ -173,12 +173,12 @@ Partial Public Class FinalizarInstalacao
                     Dim cnpj As String = ""
                     Dim servidor As String = ""
                     Dim XML As String = ""
-                    nome_do_BD = dt_cti.Rows(0)("Nome_banco_de_dados")
-                    id_BD = dt_cti.Rows(0)("ID")
-                    empresa = dt_cti.Rows(0)("EMPRESA")
-                    cnpj = dt_cti.Rows(0)("CNPJ")
-                    servidor = dt_cti.Rows(0)("SERVIDOR")
-                    XML = dt_cti.Rows(0)("XML")
+                    nome_do_BD = dt_dados_de_conexao.Rows(0)("Nome_banco_de_dados")
+                    id_BD = dt_dados_de_conexao.Rows(0)("ID")
+                    empresa = dt_dados_de_conexao.Rows(0)("EMPRESA")
+                    cnpj = dt_dados_de_conexao.Rows(0)("CNPJ")
+                    servidor = dt_dados_de_conexao.Rows(0)("SERVIDOR")
+                    XML = dt_dados_de_conexao.Rows(0)("XML")
                     XML = XML.Replace("&", "\")
                     Dim server_atual As String = Dns.GetHostName
                     If servidor <> server_atual Then
@@ -188,7 +188,7 @@ Partial Public Class FinalizarInstalacao
                     'gravar na tabela de conexões, e inserir este registro 
 
                     Dim conn_sql As SqlClient.SqlConnection
-                    conn_sql = Testar_conexao_sql_server("Conec_sql")
+                    conn_sql = GetConnection_sa("Conec_sql")
                     Dim result As Integer = 0
                     Try
                         conn_sql.Open()
@@ -255,7 +255,7 @@ Partial Public Class FinalizarInstalacao
 
                 Dim servidor As String = Dns.GetHostName
                 Dim conn_sql As SqlClient.SqlConnection
-                conn_sql = Testar_conexao_sql_server("Conec_sql")
+                conn_sql = GetConnection_sa("Conec_sql")
                 Dim result As Integer = 0
                 Try
                     conn_sql.Open()
@@ -336,8 +336,8 @@ Partial Public Class FinalizarInstalacao
                     Using streamReader = New StreamReader(response.GetResponseStream())
                         Dim result As String = streamReader.ReadToEnd()
                         If Not String.IsNullOrEmpty(result) AndAlso result.Length > 2 Then
-                            Dim nomesArquivos As List(Of Object) = JsonConvert.DeserializeObject(Of List(Of Object))(result)
-                            For Each nomeArquivo In nomesArquivos
+                            Dim registros As List(Of Object) = JsonConvert.DeserializeObject(Of List(Of Object))(result)
+                            For Each registro In registros
                                 'verificamos c existe registro
                                 'se existir, fazemos update
                                 'senao, fazemos insert
@@ -428,7 +428,6 @@ Partial Public Class FinalizarInstalacao
     End Function
     Public Function WEBQUEST_API_I_U_D(url As String, method As String, data As String) As String
 
-        Dim servi As String = url
         Try
             'criando um objeto request passando a url
 
@@ -437,8 +436,7 @@ Partial Public Class FinalizarInstalacao
             'definindo a propriedades do request para o envio dos dados via post
 
             request.Method = method
-            Dim postData As Object = data
-            Dim bytedata As Byte() = Encoding.UTF8.GetBytes(postData)
+            Dim bytedata As Byte() = Encoding.UTF8.GetBytes(data)
             request.ContentType = "application/json"
             request.Method = "POST"
             request.ContentLength = bytedata.Length
@@ -460,8 +458,7 @@ Partial Public Class FinalizarInstalacao
             Return DADOS_WEB
 
         Catch ex As Exception
-            Dim msg As String = ErrorToString()
-            WEBQUEST_API_I_U_D = "Servidir : " & servi & "///" & ErrorToString()
+            WEBQUEST_API_I_U_D = "Servidir : " & url & "///" & ErrorToString()
         End Try
 
     End Function
@@ -507,14 +504,14 @@ Partial Public Class FinalizarInstalacao
 
             lbl_legenda.Text = "Redefinindo Logon Sa..."
             lbl_legenda.Refresh()
-            Dim xsql As SqlClient.SqlConnection = GetConnection_master()
-            xsql.Open()
+            Dim cn As SqlClient.SqlConnection = GetConnection_master()
+            cn.Open()
             Dim cmd_2 As New SqlCommand
             cmd_2.CommandText = "sp_password @old = null, @new = '<SA_PASSWORD>', @loginame = 'sa' ALTER LOGIN [sa] ENABLE"
             cmd_2.CommandType = CommandType.Text
-            cmd_2.Connection = xsql
+            cmd_2.Connection = cn
             cmd_2.ExecuteNonQuery()
-            xsql.Close()
+            cn.Close()
             If Habilitar_logon_com_senha() = True Then
                 lbl_legenda.Text = "Elevando privilégios..."
                 lbl_legenda.Refresh()

@@ -362,7 +362,7 @@ Sair:
         End If
     End Sub
 
-    Private Sub MetroButton4_Click(sender As Object, e As EventArgs) Handles btn_marcar_sqlserver_2022.Click
+    Private Sub btn_marcar_sqlserver_2022_Click(sender As Object, e As EventArgs) Handles btn_marcar_sqlserver_2022.Click
         If btn_marcar_sqlserver_2022.BackgroundImage Is Nothing Then
             btn_marcar_sqlserver_2022.BackgroundImage = My.Resources.Marcador_16bit
             btn_marcar_sqlserver_2022.BackColor = MetroFramework.MetroColors.Purple
@@ -538,10 +538,10 @@ Sair:
         Try
             Dim macddress = ""
 
-            Dim commandoo = New ManagementClass("Win32_NetworkAdapterConfiguration")
+            Dim adaptadores = New ManagementClass("Win32_NetworkAdapterConfiguration")
             Dim returnObject As ManagementBaseObject
 
-            For Each returnObject In commandoo.GetInstances
+            For Each returnObject In adaptadores.GetInstances
 
                 If returnObject("IPenabled") = True Then
 
@@ -606,10 +606,10 @@ Sair:
         Try
             Dim macddress = ""
 
-            Dim commandoo = New ManagementClass("Win32_NetworkAdapterConfiguration")
+            Dim adaptadores = New ManagementClass("Win32_NetworkAdapterConfiguration")
             Dim returnObject As ManagementBaseObject
 
-            For Each returnObject In commandoo.GetInstances
+            For Each returnObject In adaptadores.GetInstances
 
                 If returnObject("IPenabled") = True Then
 
@@ -654,10 +654,10 @@ Sair:
         Try
             Dim macddress = ""
 
-            Dim commandoo = New ManagementClass("Win32_NetworkAdapterConfiguration")
+            Dim adaptadores = New ManagementClass("Win32_NetworkAdapterConfiguration")
             Dim returnObject As ManagementBaseObject
 
-            For Each returnObject In commandoo.GetInstances
+            For Each returnObject In adaptadores.GetInstances
 
                 If returnObject("IPenabled") = True Then
 
@@ -774,8 +774,8 @@ Sair:
             Dim NOME_FANTASIAS As String = ""
             Dim cnpj_sql As String = ""
             Dim xmls As String = ""
-            Dim nsnbd As String = ""
-            nsnbd = tabela_servidor_cloud.Rows(0)("Nome_banco_de_dados")
+            Dim Nome_banco_de_dados As String = ""
+            Nome_banco_de_dados = tabela_servidor_cloud.Rows(0)("Nome_banco_de_dados")
             Dim ID As Integer = tabela_servidor_cloud.Rows(0)("ID")
             NOME_FANTASIAS = tabela_servidor_cloud.Rows(0)("EMPRESA")
             cnpj_sql = tabela_servidor_cloud.Rows(0)("CNPJ")
@@ -788,7 +788,7 @@ Sair:
                 lbl_legenda_mostrar.Text = "Sevidor Localizado! {{ Testando conexão com sqlserver }}..."
                 Me.Refresh()
 
-                If Testar_conexa_com_instancia(server_sql, "_" & nsnbd) = True Then
+                If Testar_conexa_com_instancia(server_sql, "_" & Nome_banco_de_dados) = True Then
                     lbl_legenda_mostrar.Text = "Sevidor Localizado! {{ Sucesso! }}..."
                     Me.Refresh()
                     Dim Conexao_servidor As String = ""

@@ -31,7 +31,7 @@ Partial Public Class FinalizarInstalacao
 
                     Try
 
-                        Dim Cn As SqlConnection = Testar_conexao_sql_server("Conec_sql") 'conexao com o banco de sistema
+                        Dim Cn As SqlConnection = GetConnection_sa("Conec_sql") 'conexao com o banco de sistema
                         Cn.Open()
                         Cn.Close()
 
@@ -53,8 +53,7 @@ Partial Public Class FinalizarInstalacao
 
     Function Confirmar_ou_criarPasta(Caminho As String)
 
-        Dim ExPics = File.Exists(Caminho)
-        If ExPics = False Then
+        If Not File.Exists(Caminho) Then
             Directory.CreateDirectory(Caminho)
         End If
 
@@ -159,7 +158,7 @@ Partial Public Class FinalizarInstalacao
             comando.CommandType = CommandType.Text
             comando.Connection = cn
 
-            Dim reader3 As SqlDataReader = comando.ExecuteReader()
+            comando.ExecuteReader()
 
             cn.Close()
             Return True
@@ -180,7 +179,7 @@ Partial Public Class FinalizarInstalacao
 
     End Sub
 
-    Private Sub MetroButton8_Click(sender As Object, e As EventArgs) Handles btn_marcar_sqlserver_2014.Click
+    Private Sub btn_marcar_sqlserver_2014_Click(sender As Object, e As EventArgs) Handles btn_marcar_sqlserver_2014.Click
         If btn_marcar_sqlserver_2014.BackgroundImage Is Nothing Then
             btn_marcar_sqlserver_2014.BackgroundImage = My.Resources.Marcador_16bit
             btn_marcar_sqlserver_2014.BackColor = MetroColors.Purple
@@ -197,7 +196,7 @@ Partial Public Class FinalizarInstalacao
         End If
     End Sub
 
-    Private Sub MetroButton14_Click(sender As Object, e As EventArgs) Handles btn_marcar_sqlserver_2019.Click
+    Private Sub btn_marcar_sqlserver_2019_Click(sender As Object, e As EventArgs) Handles btn_marcar_sqlserver_2019.Click
         If btn_marcar_sqlserver_2019.BackgroundImage Is Nothing Then
             btn_marcar_sqlserver_2019.BackgroundImage = My.Resources.Marcador_16bit
             btn_marcar_sqlserver_2019.BackColor = MetroColors.Purple
