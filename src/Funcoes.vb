@@ -161,7 +161,7 @@ Module Funcoes
             End Using
         End Try
     End Function
-    Public Function Instalar000001(Destino As String, Origem As String) As Boolean
+    Public Function Instalar_com_WinRAR(Destino As String, Origem As String) As Boolean
         frmMain.lbl_instalando.Text = "Instalando Atualização....."
         frmMain.lbl_instalando.Refresh()
         Try

@@ -12,21 +12,17 @@ Imports Microsoft.Win32
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
-    'Exigido pelo Windows Form Designer
-
     Public Function InstalarSubstituindo(Destino As String, Origem As String) As Boolean
         Try
             lbl_progesso_cmd.Text = "Instalando o UniNFe....Aguarde!"
             lbl_progesso_cmd.Refresh()
 
 
-            Dim OrigemArquivo = Origem
-            Dim DestinoArquivo As String = Destino
-            Using ZipFile As ZipFile = ZipFile.Read(OrigemArquivo)
+            Using ZipFile As ZipFile = ZipFile.Read(Origem)
                 pgbarDownload.Maximum=ZipFile.Count
                 pgbarDownload.Value=0
                 For Each Arquivo As ZipEntry In ZipFile
-                    Arquivo.Extract(DestinoArquivo, ExtractExistingFileAction.OverwriteSilently)
+                    Arquivo.Extract(Destino, ExtractExistingFileAction.OverwriteSilently)
                     pgbarDownload.Value=pgbarDownload.Value + 1
                     pgbarDownload.Refresh
                 Next
@@ -188,7 +184,7 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private Sub Button7_Click(sender As Object, e As EventArgs) Handles btn_inciar_instalar.Click
+    Private Sub btn_inciar_instalar_Click(sender As Object, e As EventArgs) Handles btn_inciar_instalar.Click
         Timer2.Stop()
         Iniciar_atualizacao()
     End Sub
@@ -381,7 +377,7 @@ Partial Public Class frmMain
         ' Atualizar a ProgressBar
         Me.pgbarDownload.Value = progresso
 
-        Dim elapsedTime As TimeSpan = DateTime.Now - downloadStartTime11111
+        Dim elapsedTime As TimeSpan = DateTime.Now - webConnectionStartTime
         Dim currentDownloadSpeed As Double = (e.BytesReceived * 8 / 1000000.0) / elapsedTime.TotalSeconds
         Dim averageDownloadSpeed As Double = (bytesRecebidos * 8 / 1000000.0) / elapsedTime.TotalSeconds
 

@@ -228,9 +228,6 @@ Partial Public Class frmMain
                 'Lendo todas as Linhas do arquivo
                 linhas = objReader.ReadToEnd.Split({Environment.NewLine}, StringSplitOptions.None)
                 objReader.Close()
-                Linha = Linha.ToString.Trim
-                Linha = Linha.ToString.TrimEnd
-                Linha = Linha.ToString.TrimStart
                 'Váriavel de Linha
                 Return linhas(Linha)
             Catch ex As Exception
@@ -457,12 +454,10 @@ Partial Public Class frmMain
                 Directory.CreateDirectory(dir)
             End If
             Dim StrUrl = "ftp://" & nome_server & "/GESOR_Updates/@banco_remoto.bak"
-            Dim Stroutro = Username
-            Dim StrPassword = Password
             Dim downloader As New WebClient()
-            Dim credentials As New NetworkCredential(Stroutro.ToString(), StrPassword.ToString())
+            Dim credentials As New NetworkCredential(Username.ToString(), Password.ToString())
             Try
-                downloader.BaseAddress = StrUrl.ToString
+                downloader.BaseAddress = StrUrl
                 downloader.Credentials = credentials
             Catch ex As Exception
 
@@ -520,12 +515,10 @@ Partial Public Class frmMain
                 Directory.CreateDirectory(dir)
             End If
             Dim StrUrl = "ftp://" & nome_server & "/GESOR_Updates/" & nome_do_backup
-            Dim Stroutro = Username
-            Dim StrPassword = Password
             Dim downloader As New WebClient()
-            Dim credentials As New NetworkCredential(Stroutro.ToString(), StrPassword.ToString())
+            Dim credentials As New NetworkCredential(Username.ToString(), Password.ToString())
             Try
-                downloader.BaseAddress = StrUrl.ToString
+                downloader.BaseAddress = StrUrl
                 downloader.Credentials = credentials
             Catch ex As Exception
 

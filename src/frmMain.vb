@@ -1,6 +1,5 @@
 Imports System.Net
 Imports System.Threading
-Imports Update.ADO
 Imports Update.Funcoes
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
@@ -13,7 +12,7 @@ Partial Public Class frmMain
     ''' NotSupportedException.
     ''' </summary>
     Private WithEvents WebConnection As New WebClient
-    Dim downloadStartTime11111 As DateTime
+    Dim webConnectionStartTime As DateTime
     ''' <summary>
     ''' Kept as Long because WebClient reports sizes as Int64. It reports -1 when the server sends
     ''' no length, so check for that before dividing by it for percent or time left.
@@ -74,6 +73,7 @@ Partial Public Class frmMain
     Public WithEvents sai_app As New MenuItem("Sair")
 #End Region
 
+    'Exigido pelo Windows Form Designer
     Private components As System.ComponentModel.IContainer
 
     ''' <summary>
