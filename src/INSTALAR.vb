@@ -26,7 +26,7 @@ Public Class INSTALAR
     Public Property ATUALIZAR_ATUALIZADOR_ As Boolean
 
     Dim AuxiXML_Config_UNINFE As String
-    Dim TRMl As New Cl_TratamentoXML
+    Dim tratamentoXml As New Cl_TratamentoXML
     Private Property VERSAO_DESKTOP As String
     Private Property CNPJ_CLIENTE As String
     Private Property UPDATE_UNINFE_WEB As Boolean
@@ -73,24 +73,21 @@ Public Class INSTALAR
     Public Function InstalarSubstituindo(Destino As String, Origem As String) As Boolean
         Try
 
-            Dim arquivo_origem As String = Origem
-            Dim PASTA_DESTINO As String = Destino
-
             Me.pgbarDownload.Text = "Preparando arquivos..."
-            Using arquivoZip As ZipFile = ZipFile.Read(arquivo_origem)
+            Using arquivoZip As ZipFile = ZipFile.Read(Origem)
 
                 Me.pgbarDownload.Text = "Descompactando arquivos Principais..."
                 For Each item In arquivoZip
 
-                    LER_ARQUIVO = PASTA_DESTINO
+                    LER_ARQUIVO = Destino
 
                     ' An entry that would resolve outside the destination is skipped without
                     ' notice, and the remaining entries are still extracted.
-                    If Not EntradaDentroDaPasta(PASTA_DESTINO, item.FileName) Then
+                    If Not EntradaDentroDaPasta(Destino, item.FileName) Then
                         Continue For
                     End If
 
-                    item.Extract(PASTA_DESTINO, ExtractExistingFileAction.OverwriteSilently)
+                    item.Extract(Destino, ExtractExistingFileAction.OverwriteSilently)
 
                 Next
 
@@ -133,13 +130,8 @@ Public Class INSTALAR
 
 
 basedisco:
-            Dim ArquivoHost As String = ""
-
-            If Not String.IsNullOrEmpty("C:\Allerel_Sistemas\SGV_Servidor\HostServer.txt") Then
-                ArquivoHost = "C:\Allerel_Sistemas\SGV_Servidor\HostServer.txt"
-            End If
-            Dim TextoHost As String = ""
-            TextoHost = "Servidor=2"
+            Dim ArquivoHost As String = "C:\Allerel_Sistemas\SGV_Servidor\HostServer.txt"
+            Dim TextoHost As String = "Servidor=2"
 
             If Not File.Exists(ArquivoHost) Then
                 Using arq As FileStream = File.Create(ArquivoHost)
@@ -206,8 +198,7 @@ System.IO.FileMode.Create, System.IO.FileAccess.Write)
             ' With leaveOpen True, closing the GZipStream leaves streamFonte open, and the Finally
             ' block closes it itself. The streams are class fields shared by every call, so calls
             ' must not overlap.
-            streamDescompactado = New GZipStream(CType(streamFonte,
-System.IO.Stream), CompressionMode.Decompress, True)
+            streamDescompactado = New GZipStream(streamFonte, CompressionMode.Decompress, True)
             Dim buffer As Byte() = New Byte(4096) {}
 
             While (True)
@@ -562,25 +553,25 @@ System.IO.Stream), CompressionMode.Decompress, True)
             If (MatarProcessosF() = True) Then
 
 
-                Dim arquivotextoGz As String = "C:\Allerel_Sistemas\Allerel_SistemasGESTOR\" & Strings.Replace(Strings.Replace("Update.exe.gz", ".gz", ""), ".exe", "") & ".exe"
+                Dim arquivoDestino As String = "C:\Allerel_Sistemas\Allerel_SistemasGESTOR\" & Strings.Replace(Strings.Replace("Update.exe.gz", ".gz", ""), ".exe", "") & ".exe"
                 Dim arquivoOrigem As String = "C:\Allerel_Sistemas\Atualizador\Update.exe.gz"
 
-                If Descompar_arquiso_gz(arquivoOrigem, arquivotextoGz) = False Then
+                If Descompar_arquiso_gz(arquivoOrigem, arquivoDestino) = False Then
                     MsgBox("Erro ao descompactar os Arquivos " & arquivoOrigem, MsgBoxStyle.OkOnly)
                 End If
 
-                Dim arquivotextoGz2 As String = "C:\Allerel_Sistemas\Allerel_SistemasGESTOR\" & Strings.Replace(Strings.Replace("Update.exe.config.gz", ".gz", ""), ".exe.config", "") & ".exe.config"
+                Dim arquivoDestino2 As String = "C:\Allerel_Sistemas\Allerel_SistemasGESTOR\" & Strings.Replace(Strings.Replace("Update.exe.config.gz", ".gz", ""), ".exe.config", "") & ".exe.config"
                 Dim arquivoOrigem2 As String = "C:\Allerel_Sistemas\Atualizador\Update.exe.config.gz"
 
-                If Descompar_arquiso_gz(arquivoOrigem2, arquivotextoGz2) = False Then
+                If Descompar_arquiso_gz(arquivoOrigem2, arquivoDestino2) = False Then
                     MsgBox("Erro ao descompactar os Arquivos " & arquivoOrigem2, MsgBoxStyle.OkOnly)
                 End If
 
 
-                Dim arquivotextoGz3 As String = "C:\Allerel_Sistemas\Allerel_SistemasGESTOR\" & Strings.Replace(Strings.Replace("Update.xml.gz", ".gz", ""), ".xml", "") & ".xml"
+                Dim arquivoDestino3 As String = "C:\Allerel_Sistemas\Allerel_SistemasGESTOR\" & Strings.Replace(Strings.Replace("Update.xml.gz", ".gz", ""), ".xml", "") & ".xml"
                 Dim arquivoOrigem3 As String = "C:\Allerel_Sistemas\Atualizador\Update.xml.gz"
 
-                If Descompar_arquiso_gz(arquivoOrigem3, arquivotextoGz3) = False Then
+                If Descompar_arquiso_gz(arquivoOrigem3, arquivoDestino3) = False Then
                     MsgBox("Erro ao descompactar os Arquivos " & arquivoOrigem3, MsgBoxStyle.OkOnly)
                 End If
             End If
@@ -616,10 +607,10 @@ System.IO.Stream), CompressionMode.Decompress, True)
 
             Dim dirInfo = New DirectoryInfo(Pasta)
 
-            Dim listaDeArquivoTxtASeremExcluidos As IEnumerable(Of FileInfo) = dirInfo.EnumerateFiles(Extensao)
+            Dim arquivosASeremExcluidos As IEnumerable(Of FileInfo) = dirInfo.EnumerateFiles(Extensao)
             Dim fiTemp As FileInfo
 
-            For Each fiTemp In listaDeArquivoTxtASeremExcluidos
+            For Each fiTemp In arquivosASeremExcluidos
                 Try
 
                     If (fiTemp.FullName.Contains("Update") = False) Then
@@ -844,9 +835,7 @@ FileIO.UIOption.AllDialogs, FileIO.RecycleOption.SendToRecycleBin)
 
                 Dim arquivo_origem = "C:\Allerel_Sistemas\Atualizador\ARQUIVOS.Zip"
                 Try
-                    Dim persistence As String
-                    persistence = ("C:\Allerel_Sistemas\UPDATE")
-                    DeletarConteudoDoDiretorio(persistence)
+                    DeletarConteudoDoDiretorio("C:\Allerel_Sistemas\UPDATE")
                 Catch ex As Exception
 
                 End Try
@@ -864,9 +853,7 @@ FileIO.UIOption.AllDialogs, FileIO.RecycleOption.SendToRecycleBin)
                 ' The main folder is emptied only after the archive has been extracted and listed.
                 ' If extraction fails, the earlier Exit Sub leaves the old install untouched.
                 Try
-                    Dim persistence As String
-                    persistence = ("C:\Allerel_Sistemas\Allerel_SistemasGESTOR")
-                    DeletarConteudoDoDiretorio(persistence)
+                    DeletarConteudoDoDiretorio("C:\Allerel_Sistemas\Allerel_SistemasGESTOR")
                 Catch ex As Exception
 
                 End Try
@@ -908,10 +895,10 @@ FileIO.UIOption.AllDialogs, FileIO.RecycleOption.SendToRecycleBin)
                             ' Example: "Foo.dll.gz" loses ".gz" to give "Foo.dll", then loses
                             ' ".dll" to give "Foo", and ".dll" is added back. Strings.Replace
                             ' removes every occurrence and is case-sensitive here.
-                            Dim arquivotextoGz As String = "C:\Allerel_Sistemas\Allerel_SistemasGESTOR\" & Strings.Replace(Strings.Replace(Me.DataGridView1.Rows(linha).Cells(0).Value, ".gz", ""), ".dll", "") & ".dll"
+                            Dim arquivoDestino As String = "C:\Allerel_Sistemas\Allerel_SistemasGESTOR\" & Strings.Replace(Strings.Replace(Me.DataGridView1.Rows(linha).Cells(0).Value, ".gz", ""), ".dll", "") & ".dll"
                             Dim arquivoOrigem As String = "C:\Allerel_Sistemas\UPDATE\" & Me.DataGridView1.Rows(linha).Cells(0).Value
 
-                            If Descompar_arquiso_gz(arquivoOrigem, arquivotextoGz) = False Then
+                            If Descompar_arquiso_gz(arquivoOrigem, arquivoDestino) = False Then
                                 MsgBox("Erro ao descompactar os Arquivos .dll", MsgBoxStyle.OkOnly)
 
                             End If
@@ -922,20 +909,20 @@ FileIO.UIOption.AllDialogs, FileIO.RecycleOption.SendToRecycleBin)
                     If (Me.DataGridView1.Rows(linha).Cells(0).Value.ToString.Contains(".exe")) Then
 
                         ' The compressed Update.exe.gz is copied unchanged into Atualizador, where
-                        ' ExecutaUpdAtualizado reads it later. The check at 820 keeps it, and
+                        ' ExecutaUpdAtualizado reads it later. The check below keeps it, and
                         ' Suporte002.exe.gz, out of the main folder.
                         If (Me.DataGridView1.Rows(linha).Cells(0).Value = "Update.exe.gz") Then
-                            Dim arquivoDS_ As String = "C:\Allerel_Sistemas\UPDATE\" & Me.DataGridView1.Rows(linha).Cells(0).Value
+                            Dim arquivoCompactado As String = "C:\Allerel_Sistemas\UPDATE\" & Me.DataGridView1.Rows(linha).Cells(0).Value
                             Dim arquivoDEST As String = "C:\Allerel_Sistemas\Atualizador\Update.exe.gz"
-                            FileSystem.FileCopy(arquivoDS_, arquivoDEST)
+                            FileSystem.FileCopy(arquivoCompactado, arquivoDEST)
                         End If
 
                         If (Me.DataGridView1.Rows(linha).Cells(0).Value <> "Suporte002.exe.gz" And Me.DataGridView1.Rows(linha).Cells(0).Value <> "Update.exe.gz") Then
 
-                            Dim arquivotextoGz As String = "C:\Allerel_Sistemas\Allerel_SistemasGESTOR\" & Strings.Replace(Strings.Replace(Me.DataGridView1.Rows(linha).Cells(0).Value, ".gz", ""), ".exe", "") & ".exe"
+                            Dim arquivoDestino As String = "C:\Allerel_Sistemas\Allerel_SistemasGESTOR\" & Strings.Replace(Strings.Replace(Me.DataGridView1.Rows(linha).Cells(0).Value, ".gz", ""), ".exe", "") & ".exe"
                             Dim arquivoOrigem As String = "C:\Allerel_Sistemas\UPDATE\" & Me.DataGridView1.Rows(linha).Cells(0).Value
 
-                            If Descompar_arquiso_gz(arquivoOrigem, arquivotextoGz) = False Then
+                            If Descompar_arquiso_gz(arquivoOrigem, arquivoDestino) = False Then
                                 MsgBox("Erro ao descompactar os Arquivos " & arquivoOrigem, MsgBoxStyle.OkOnly)
                             End If
 
@@ -947,10 +934,10 @@ FileIO.UIOption.AllDialogs, FileIO.RecycleOption.SendToRecycleBin)
 
                     If (Me.DataGridView1.Rows(linha).Cells(0).Value.ToString.Contains(".jpg")) Then
 
-                        Dim arquivotextoGz As String = "C:\Allerel_Sistemas\Allerel_SistemasGESTOR\Pub\" & Strings.Replace(Strings.Replace(Me.DataGridView1.Rows(linha).Cells(0).Value, ".gz", ""), ".jpg", "") & ".jpg"
+                        Dim arquivoDestino As String = "C:\Allerel_Sistemas\Allerel_SistemasGESTOR\Pub\" & Strings.Replace(Strings.Replace(Me.DataGridView1.Rows(linha).Cells(0).Value, ".gz", ""), ".jpg", "") & ".jpg"
                         Dim arquivoOrigem As String = "C:\Allerel_Sistemas\UPDATE\" & Me.DataGridView1.Rows(linha).Cells(0).Value
 
-                        If Descompar_arquiso_gz(arquivoOrigem, arquivotextoGz) = False Then
+                        If Descompar_arquiso_gz(arquivoOrigem, arquivoDestino) = False Then
                             MsgBox("Erro ao descompactar os Arquivos " & arquivoOrigem, MsgBoxStyle.OkOnly)
                         End If
 
@@ -959,10 +946,10 @@ FileIO.UIOption.AllDialogs, FileIO.RecycleOption.SendToRecycleBin)
                     '########DESCOMPACTAR .JPEG MOVENDO DA PASTA RAIZ UPDATE PARA A PASTA PUB###################
                     If (Me.DataGridView1.Rows(linha).Cells(0).Value.ToString.Contains(".jpeg")) Then
 
-                        Dim arquivotextoGz As String = "C:\Allerel_Sistemas\Allerel_SistemasGESTOR\Pub\" & Strings.Replace(Strings.Replace(Me.DataGridView1.Rows(linha).Cells(0).Value, ".gz", ""), ".jpeg", "") & ".jpeg"
+                        Dim arquivoDestino As String = "C:\Allerel_Sistemas\Allerel_SistemasGESTOR\Pub\" & Strings.Replace(Strings.Replace(Me.DataGridView1.Rows(linha).Cells(0).Value, ".gz", ""), ".jpeg", "") & ".jpeg"
                         Dim arquivoOrigem As String = "C:\Allerel_Sistemas\UPDATE\" & Me.DataGridView1.Rows(linha).Cells(0).Value
 
-                        If Descompar_arquiso_gz(arquivoOrigem, arquivotextoGz) = False Then
+                        If Descompar_arquiso_gz(arquivoOrigem, arquivoDestino) = False Then
                             MsgBox("Erro ao descompactar os Arquivos " & arquivoOrigem, MsgBoxStyle.OkOnly)
                         End If
 
@@ -972,10 +959,10 @@ FileIO.UIOption.AllDialogs, FileIO.RecycleOption.SendToRecycleBin)
                     '########DESCOMPACTAR .PNG MOVENDO DA PASTA RAIZ UPDATE PARA A PASTA PUB###################
                     If (Me.DataGridView1.Rows(linha).Cells(0).Value.ToString.Contains(".png")) Then
 
-                        Dim arquivotextoGz As String = "C:\Allerel_Sistemas\Allerel_SistemasGESTOR\Pub\" & Strings.Replace(Strings.Replace(Me.DataGridView1.Rows(linha).Cells(0).Value, ".gz", ""), ".png", "") & ".png"
+                        Dim arquivoDestino As String = "C:\Allerel_Sistemas\Allerel_SistemasGESTOR\Pub\" & Strings.Replace(Strings.Replace(Me.DataGridView1.Rows(linha).Cells(0).Value, ".gz", ""), ".png", "") & ".png"
                         Dim arquivoOrigem As String = "C:\Allerel_Sistemas\UPDATE\" & Me.DataGridView1.Rows(linha).Cells(0).Value
 
-                        If Descompar_arquiso_gz(arquivoOrigem, arquivotextoGz) = False Then
+                        If Descompar_arquiso_gz(arquivoOrigem, arquivoDestino) = False Then
                             MsgBox("Erro ao descompactar os Arquivos " & arquivoOrigem, MsgBoxStyle.OkOnly)
                         End If
 
@@ -985,10 +972,10 @@ FileIO.UIOption.AllDialogs, FileIO.RecycleOption.SendToRecycleBin)
                     '########DESCOMPACTAR .RPT MOVENDO DA PASTA RAIZ UPDATE PARA A PASTA RELATORIOS###################
                     If (Me.DataGridView1.Rows(linha).Cells(0).Value.ToString.Contains(".rpt")) Then
 
-                        Dim arquivotextoGz As String = "C:\Allerel_Sistemas\Allerel_SistemasGESTOR\Relatorios\" & Strings.Replace(Strings.Replace(Me.DataGridView1.Rows(linha).Cells(0).Value, ".gz", ""), ".rpt", "") & ".rpt"
+                        Dim arquivoDestino As String = "C:\Allerel_Sistemas\Allerel_SistemasGESTOR\Relatorios\" & Strings.Replace(Strings.Replace(Me.DataGridView1.Rows(linha).Cells(0).Value, ".gz", ""), ".rpt", "") & ".rpt"
                         Dim arquivoOrigem As String = "C:\Allerel_Sistemas\UPDATE\" & Me.DataGridView1.Rows(linha).Cells(0).Value
 
-                        If Descompar_arquiso_gz(arquivoOrigem, arquivotextoGz) = False Then
+                        If Descompar_arquiso_gz(arquivoOrigem, arquivoDestino) = False Then
                             MsgBox("Erro ao descompactar os Arquivos " & arquivoOrigem, MsgBoxStyle.OkOnly)
                         End If
 
@@ -1002,15 +989,15 @@ FileIO.UIOption.AllDialogs, FileIO.RecycleOption.SendToRecycleBin)
                         ' Update.xml.gz is both kept compressed in Atualizador and decompressed
                         ' into the main folder.
                         If (Me.DataGridView1.Rows(linha).Cells(0).Value = "Update.xml.gz") Then
-                            Dim arquivoDS_ As String = "C:\Allerel_Sistemas\UPDATE\" & Me.DataGridView1.Rows(linha).Cells(0).Value
+                            Dim arquivoCompactado As String = "C:\Allerel_Sistemas\UPDATE\" & Me.DataGridView1.Rows(linha).Cells(0).Value
                             Dim arquivoDEST As String = "C:\Allerel_Sistemas\Atualizador\Update.xml.gz"
-                            FileSystem.FileCopy(arquivoDS_, arquivoDEST)
+                            FileSystem.FileCopy(arquivoCompactado, arquivoDEST)
                         End If
 
-                        Dim arquivotextoGz As String = "C:\Allerel_Sistemas\Allerel_SistemasGESTOR\" & Strings.Replace(Strings.Replace(Me.DataGridView1.Rows(linha).Cells(0).Value, ".gz", ""), ".xml", "") & ".xml"
+                        Dim arquivoDestino As String = "C:\Allerel_Sistemas\Allerel_SistemasGESTOR\" & Strings.Replace(Strings.Replace(Me.DataGridView1.Rows(linha).Cells(0).Value, ".gz", ""), ".xml", "") & ".xml"
                         Dim arquivoOrigem As String = "C:\Allerel_Sistemas\UPDATE\" & Me.DataGridView1.Rows(linha).Cells(0).Value
 
-                        If Descompar_arquiso_gz(arquivoOrigem, arquivotextoGz) = False Then
+                        If Descompar_arquiso_gz(arquivoOrigem, arquivoDestino) = False Then
                             MsgBox("Erro ao descompactar os Arquivos " & arquivoOrigem, MsgBoxStyle.OkOnly)
                         End If
 
@@ -1019,10 +1006,10 @@ FileIO.UIOption.AllDialogs, FileIO.RecycleOption.SendToRecycleBin)
                     '###################DESCOMPACTAR .XML MOVENDO DA PASTA RAIZ PARA A PRINCIPAL DO PROGRAMA################################
                     If (Me.DataGridView1.Rows(linha).Cells(0).Value.ToString.Contains(".xml")) Then
 
-                        Dim arquivotextoGz As String = "C:\Allerel_Sistemas\Allerel_SistemasGESTOR\" & Strings.Replace(Strings.Replace(Me.DataGridView1.Rows(linha).Cells(0).Value, ".gz", ""), ".xml", "") & ".xml"
+                        Dim arquivoDestino As String = "C:\Allerel_Sistemas\Allerel_SistemasGESTOR\" & Strings.Replace(Strings.Replace(Me.DataGridView1.Rows(linha).Cells(0).Value, ".gz", ""), ".xml", "") & ".xml"
                         Dim arquivoOrigem As String = "C:\Allerel_Sistemas\UPDATE\" & Me.DataGridView1.Rows(linha).Cells(0).Value
 
-                        If Descompar_arquiso_gz(arquivoOrigem, arquivotextoGz) = False Then
+                        If Descompar_arquiso_gz(arquivoOrigem, arquivoDestino) = False Then
                             MsgBox("Erro ao descompactar os Arquivos " & arquivoOrigem, MsgBoxStyle.OkOnly)
                         End If
 
@@ -1035,15 +1022,15 @@ FileIO.UIOption.AllDialogs, FileIO.RecycleOption.SendToRecycleBin)
                         ' Example: "Update.exe.config.gz" becomes "Update.exe.config", then
                         ' "Update", and ".exe.config" is added back to give "Update.exe.config".
                         If (Me.DataGridView1.Rows(linha).Cells(0).Value = "Update.exe.config.gz") Then
-                            Dim arquivoDS_ As String = "C:\Allerel_Sistemas\UPDATE\" & Me.DataGridView1.Rows(linha).Cells(0).Value
+                            Dim arquivoCompactado As String = "C:\Allerel_Sistemas\UPDATE\" & Me.DataGridView1.Rows(linha).Cells(0).Value
                             Dim arquivoDEST As String = "C:\Allerel_Sistemas\Atualizador\Update.exe.config.gz"
-                            FileSystem.FileCopy(arquivoDS_, arquivoDEST)
+                            FileSystem.FileCopy(arquivoCompactado, arquivoDEST)
                         End If
 
-                        Dim arquivotextoGz As String = "C:\Allerel_Sistemas\Allerel_SistemasGESTOR\" & Strings.Replace(Strings.Replace(Me.DataGridView1.Rows(linha).Cells(0).Value, ".gz", ""), ".exe.config", "") & ".exe.config"
+                        Dim arquivoDestino As String = "C:\Allerel_Sistemas\Allerel_SistemasGESTOR\" & Strings.Replace(Strings.Replace(Me.DataGridView1.Rows(linha).Cells(0).Value, ".gz", ""), ".exe.config", "") & ".exe.config"
                         Dim arquivoOrigem As String = "C:\Allerel_Sistemas\UPDATE\" & Me.DataGridView1.Rows(linha).Cells(0).Value
 
-                        If Descompar_arquiso_gz(arquivoOrigem, arquivotextoGz) = False Then
+                        If Descompar_arquiso_gz(arquivoOrigem, arquivoDestino) = False Then
                             MsgBox("Erro ao descompactar os Arquivos " & arquivoOrigem, MsgBoxStyle.OkOnly)
                         End If
                     End If
@@ -1051,10 +1038,10 @@ FileIO.UIOption.AllDialogs, FileIO.RecycleOption.SendToRecycleBin)
                     '########DESCOMPACTAR .frx MOVENDO DA PASTA RAIZ UPDATE PARA A PRINCIPAL DO PROGRAMA###################
                     If (Me.DataGridView1.Rows(linha).Cells(0).Value.ToString.Contains(".frx")) Then
 
-                        Dim arquivotextoGz As String = "C:\Allerel_Sistemas\Allerel_SistemasGESTOR\" & Strings.Replace(Strings.Replace(Me.DataGridView1.Rows(linha).Cells(0).Value, ".gz", ""), ".frx", "") & ".frx"
+                        Dim arquivoDestino As String = "C:\Allerel_Sistemas\Allerel_SistemasGESTOR\" & Strings.Replace(Strings.Replace(Me.DataGridView1.Rows(linha).Cells(0).Value, ".gz", ""), ".frx", "") & ".frx"
                         Dim arquivoOrigem As String = "C:\Allerel_Sistemas\UPDATE\" & Me.DataGridView1.Rows(linha).Cells(0).Value
 
-                        If Descompar_arquiso_gz(arquivoOrigem, arquivotextoGz) = False Then
+                        If Descompar_arquiso_gz(arquivoOrigem, arquivoDestino) = False Then
                             MsgBox("Erro ao descompactar os Arquivos " & arquivoOrigem, MsgBoxStyle.OkOnly)
                         End If
 
@@ -1063,10 +1050,10 @@ FileIO.UIOption.AllDialogs, FileIO.RecycleOption.SendToRecycleBin)
                     '########DESCOMPACTAR .pdf MOVENDO DA PASTA RAIZ UPDATE PARA A PRINCIPAL DO PROGRAMA###################
                     If (Me.DataGridView1.Rows(linha).Cells(0).Value.ToString.Contains(".pdf")) Then
 
-                        Dim arquivotextoGz As String = "C:\Allerel_Sistemas\Allerel_SistemasGESTOR\" & Strings.Replace(Strings.Replace(Me.DataGridView1.Rows(linha).Cells(0).Value, ".gz", ""), ".pdf", "") & ".pdf"
+                        Dim arquivoDestino As String = "C:\Allerel_Sistemas\Allerel_SistemasGESTOR\" & Strings.Replace(Strings.Replace(Me.DataGridView1.Rows(linha).Cells(0).Value, ".gz", ""), ".pdf", "") & ".pdf"
                         Dim arquivoOrigem As String = "C:\Allerel_Sistemas\UPDATE\" & Me.DataGridView1.Rows(linha).Cells(0).Value
 
-                        If Descompar_arquiso_gz(arquivoOrigem, arquivotextoGz) = False Then
+                        If Descompar_arquiso_gz(arquivoOrigem, arquivoDestino) = False Then
                             MsgBox("Erro ao descompactar os Arquivos " & arquivoOrigem, MsgBoxStyle.OkOnly)
                         End If
 
