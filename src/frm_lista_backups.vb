@@ -10,7 +10,7 @@ Public Class frm_lista_backups
     Private lbl_logicalnamemdf_ As String
     Private lbl_logicalnamelog_ As String
     Private Label10_ As String
-    Private Label7_ As String
+    Private Label9_ As String
     Private Versao_banco_de_dados As String
     Private nome_do_banco_de_dados_cliente As String
     Dim Operacao_concluida As Boolean
@@ -73,11 +73,11 @@ Public Class frm_lista_backups
                 If resultado <> "" Then
 
                     resultado = resultado.Replace(".gz", "")
-                    Dim letras = Mid(resultado, 1, 2)
-                    Dim numeros As String = ""
-                    numeros = Mid(resultado, 3, 4)
+                    Dim horas = Mid(resultado, 1, 2)
+                    Dim minutos As String = ""
+                    minutos = Mid(resultado, 3, 4)
                     Dim texto_horario As String = ""
-                    texto_horario = letras + ":" + numeros
+                    texto_horario = horas + ":" + minutos
                     MetroGrid1.Rows(n).Cells(6).Value = texto_horario
                 End If
             Next
@@ -87,16 +87,13 @@ Public Class frm_lista_backups
         End If
     End Sub
 
-    Public Function Modelo_datagrid_2023(ByVal dtg_grid As DataGridView, ByVal Largura_da_rows As Integer, Optional modo_virtual As Boolean = False) As DataGridView
+    Public Function Modelo_datagrid_2023(ByVal dtg_grid As DataGridView, ByVal altura_da_rows As Integer, Optional modo_virtual As Boolean = False) As DataGridView
 
         modo_virtual = False
 
-        Dim altura_da_rows As Integer = 0
-
-        If Largura_da_rows = 0 Then
-            Largura_da_rows = 40
+        If altura_da_rows = 0 Then
+            altura_da_rows = 40
         End If
-        altura_da_rows = Largura_da_rows
 
         Dim cabecalho As New DataGridViewCellStyle
         Dim linhas As New DataGridViewCellStyle
@@ -298,15 +295,14 @@ Public Class frm_lista_backups
             If Versao_banco_de_dados = "2022" Then Caminho_para_pasta_data = "C:\Program Files\Microsoft SQL Server\MSSQL16.SQLEXPRESS\MSSQL\DATA"
             Dim Caminho_com_restori As String = ""
             Caminho_com_restori = Caminho_para_pasta_data & "\Restori.bak"
-            Dim caminho As String = Caminho_para_pasta_data
 
             'Deletando restouri.bak se ele já existir
             File.Delete(Caminho_com_restori)
 
             'removendo arquivos .gz da pasta data
-            Dim files1() As String = Directory.GetFiles(caminho & "\", "*.gz")
+            Dim arquivosGz() As String = Directory.GetFiles(Caminho_para_pasta_data & "\", "*.gz")
 
-            For Each arquivo As String In files1
+            For Each arquivo As String In arquivosGz
                 If arquivo.Contains(".gz") Then
                     File.Delete(arquivo)
                 End If
@@ -396,8 +392,7 @@ Public Class frm_lista_backups
         Dim Caminho_com_restori As String = Caminho_para_pasta_data & "\Restori.bak"
         Try
             If CheckBox2.Checked = True OrElse Descompactar_arquivos(Caminho_para_pasta_data & "\" & Nome_do_backup, Caminho_com_restori) = True Then
-                Nome_do_backup = nome_banco_de_dados
-                If RestaurarDatabase(Nome_do_backup) Then
+                If RestaurarDatabase(nome_banco_de_dados) Then
                     Operacao_concluida1 = True
                     Return True
                 End If
@@ -488,9 +483,7 @@ Public Class frm_lista_backups
             Return True
         Catch ex As Exception
             Legenda_operacao = "Não foi possível Restaurar(!) ..."
-            Dim resuttado As Boolean = Tentativa_outro_modo(nome_do_banco_de_dados)
-
-            Return resuttado
+            Return Tentativa_outro_modo(nome_do_banco_de_dados)
         Finally
             ' Fecha a conexão com o banco de dados
             If (conexao.State = ConnectionState.Open) Then
@@ -541,8 +534,7 @@ Public Class frm_lista_backups
             End Using
             Return True
         Catch ex As Exception
-            Dim resuttado As Boolean = Restauar_baseando_se_em_dados_logicos(nome_do_banco_de_dados)
-            Return resuttado
+            Return Restauar_baseando_se_em_dados_logicos(nome_do_banco_de_dados)
         Finally
             ' Fecha a conexão com o banco de dados
             conexao.Close()
@@ -665,7 +657,7 @@ Public Class frm_lista_backups
             Dim folderpath As String = Caminho_para_pasta_data
 
             If (Not File.Exists(folderpath)) Then
-                Dim d As DirectoryInfo = Directory.CreateDirectory(folderpath)
+                Directory.CreateDirectory(folderpath)
             End If
 
             Dim server As String = "ftp://ftp.backupcloud.example/Diretorio_de_backup/" & nome_banco_de_dados & "/" & nome_do_backup.ToString
@@ -675,10 +667,10 @@ Public Class frm_lista_backups
 
             Dim cli As New Net.WebClient
 
-            Dim useraccount As New Net.NetworkCredential(ftpUsername.ToString, ftppass.ToString)
+            Dim useraccount As New Net.NetworkCredential(ftpUsername, ftppass)
 
             Try
-                cli.BaseAddress = server.ToString
+                cli.BaseAddress = server
                 cli.Credentials = useraccount
             Catch ex As Exception
             End Try
@@ -738,7 +730,7 @@ Public Class frm_lista_backups
         lbl_logicalnamemdf.Text = lbl_logicalnamemdf_
         lbl_logicalnamelog.Text = lbl_logicalnamelog_
         Label10.Text = Label10_
-        Label9.Text = Label7_
+        Label9.Text = Label9_
     End Sub
 
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
@@ -773,7 +765,7 @@ Public Class frm_lista_backups
                 lbl_logicalnamemdf_ = tabela.Rows(0)("LogicalName")
                 lbl_logicalnamelog_ = tabela.Rows(1)("LogicalName")
                 Label10_ = tabela.Rows(0)("PhysicalName")
-                Label7_ = tabela.Rows(1)("PhysicalName")
+                Label9_ = tabela.Rows(1)("PhysicalName")
             End If
         Catch ex As Exception
 
