@@ -130,8 +130,13 @@ Public Class INSTALAR
 
 
 basedisco:
-            Dim ArquivoHost As String = "C:\Allerel_Sistemas\SGV_Servidor\HostServer.txt"
-            Dim TextoHost As String = "Servidor=2"
+            Dim ArquivoHost As String = ""
+
+            If Not String.IsNullOrEmpty("C:\Allerel_Sistemas\SGV_Servidor\HostServer.txt") Then
+                ArquivoHost = "C:\Allerel_Sistemas\SGV_Servidor\HostServer.txt"
+            End If
+            Dim TextoHost As String = ""
+            TextoHost = "Servidor=2"
 
             If Not File.Exists(ArquivoHost) Then
                 Using arq As FileStream = File.Create(ArquivoHost)
